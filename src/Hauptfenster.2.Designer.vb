@@ -1,0 +1,57 @@
+Partial Class Hauptfenster
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents LabelSymbolartNC As Label
+    Friend WithEvents LabelSymbolartNC_2 As Label
+    Friend WithEvents ContextMenuStrip1 As ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem4 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem7 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem9 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem10 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem11 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem12 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem13 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem14 As ToolStripMenuItem
+    Friend WithEvents LabelSymbolartTA_2 As Label
+    Friend WithEvents LabelSymbolartTa As Label
+    Friend WithEvents ToolStripMenuItem15 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem8 As ToolStripMenuItem
+    Friend WithEvents ImageListSymbolTyp As ImageList
+    Friend WithEvents RButtonUR As RadioButton
+    Friend WithEvents RButtonUL As RadioButton
+    Friend WithEvents RButtonOR As RadioButton
+    Friend WithEvents TabPageMA4 As TabPage
+    Friend WithEvents PBoxMA4_28 As PictureBox
+    Friend WithEvents PBoxMA4_12 As PictureBox
+    Friend WithEvents PBoxMA4_24 As PictureBox
+    Friend WithEvents PBoxMA4_16 As PictureBox
+    Friend WithEvents PBoxMA4_20 As PictureBox
+    Friend WithEvents PBoxOriginal4 As PictureBox
+    Friend WithEvents LabelSymbolartMA4_2 As Label
+    Friend WithEvents LabelSymbolartMA4 As Label
+    Friend WithEvents ToolStripMenuItem16 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem17 As ToolStripMenuItem
+    Friend WithEvents Button1_einfügen As Button
+    Friend WithEvents ToolTip2 As ToolTip
+    Friend WithEvents ImageListTooltip As ImageList
+    Friend WithEvents LabelSymbolartRM2_2 As Label
+    Friend WithEvents LabelSymbolartRM2 As Label
+    Friend WithEvents ToolStripMenuItem18 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem19 As ToolStripMenuItem
+    Friend WithEvents ToolTip3 As ToolTip
+    Friend WithEvents PictureBox_Zwischenablage As PictureBox
+    Friend WithEvents ToolStrip1 As ToolStrip
+    Friend WithEvents TS_Button_BzS As ToolStripButton
+    Friend WithEvents TS_Button_Tabelle As ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As ToolStripSeparator
+    Friend WithEvents TS_Button_Exit As ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents TS_Button_Info As ToolStripButton
+    Friend WithEvents PanelBzS As Panel
+End Class

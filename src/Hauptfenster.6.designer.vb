@@ -1,0 +1,55 @@
+Partial Class Hauptfenster
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents DataGridViewImageColumn3 As System.Windows.Forms.DataGridViewImageColumn
+    Friend WithEvents DataGridViewTextBoxColumn15 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewImageColumn4 As System.Windows.Forms.DataGridViewImageColumn
+    Friend WithEvents DataGridViewTextBoxColumn16 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents PanelFlexAnzeige As System.Windows.Forms.Panel
+    Friend WithEvents PanelSyAnzeige As System.Windows.Forms.Panel
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxNotiz As System.Windows.Forms.TextBox
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents TextBoxKategorieanzeige As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBoxFlex As System.Windows.Forms.GroupBox
+    Friend WithEvents Panel_Verschub As System.Windows.Forms.Panel
+    Friend WithEvents Button_rechts As System.Windows.Forms.Button
+    Friend WithEvents Button_oben As System.Windows.Forms.Button
+    Friend WithEvents Button_links As System.Windows.Forms.Button
+    Friend WithEvents Button_unten As System.Windows.Forms.Button
+    Friend WithEvents ButtonMoveDownGruppe As System.Windows.Forms.Button
+    Friend WithEvents ButtonMoveUpGruppe As System.Windows.Forms.Button
+    Friend WithEvents ButtonMoveDownRotation As System.Windows.Forms.Button
+    Friend WithEvents ButtonMoveUpRotation As System.Windows.Forms.Button
+    Friend WithEvents ButtonMoveDownSG As System.Windows.Forms.Button
+    Friend WithEvents ButtonMoveUpSG As System.Windows.Forms.Button
+    Friend WithEvents PanelRotation As System.Windows.Forms.Panel
+    Friend WithEvents ButtonEinfügenSG As System.Windows.Forms.Button
+    Friend WithEvents ButtonAusschneidenSG As System.Windows.Forms.Button
+    Friend WithEvents ButtonLöschenSG As System.Windows.Forms.Button
+    Friend WithEvents ButtonNeuSG As System.Windows.Forms.Button
+    Friend WithEvents ButtonFlexXYSG As System.Windows.Forms.Button
+    Friend WithEvents ButtonAbmessungSG As System.Windows.Forms.Button
+    Friend WithEvents ButtonFlexYSG As System.Windows.Forms.Button
+    Friend WithEvents ButtonFlexXSG As System.Windows.Forms.Button
+    Friend WithEvents ButtonNoFlexSG As System.Windows.Forms.Button
+    Friend WithEvents ButtonLöschenGruppe As System.Windows.Forms.Button
+    Friend WithEvents ButtonNeuGruppe As System.Windows.Forms.Button
+    Friend WithEvents ButtonLöschenRotation As System.Windows.Forms.Button
+    Friend WithEvents ButtonNeuRotation As System.Windows.Forms.Button
+    Friend WithEvents Column10 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents Column11 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents PanelBetaButtons As System.Windows.Forms.Panel
+    Friend WithEvents ContextMenuRotation As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents ToolStripMenuItem32 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem34 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem35 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem36 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ButtonICO As System.Windows.Forms.Button
+    Friend WithEvents ButtonCopyRotation As System.Windows.Forms.Button
+    Friend WithEvents ButtonCopyRotationMirror As System.Windows.Forms.Button
+    Friend WithEvents ButtonClear As System.Windows.Forms.Button
+    Friend WithEvents Panel_AutoRotate As System.Windows.Forms.Panel
+    Friend WithEvents Button_Renumber As System.Windows.Forms.Button
+    Friend WithEvents TS_SplitButton_Help As System.Windows.Forms.ToolStripSplitButton
+End Class
