@@ -741,9 +741,9 @@ Partial Public Class Hauptfenster
             '  Suchen der Verzeichnisse
             '**************************************************************
             For Each Verzeichnis As String In Directory.GetDirectories(sDir)
-                ' The folder name is the text after the last backslash. For example,
+                ' The folder name is the text after the last separator. For example,
                 ' "...\Tabellen\Meine" gives "Meine".
-                sVerzeichnis = Verzeichnis.Substring(Verzeichnis.LastIndexOf("\") + 1)
+                sVerzeichnis = Path.GetFileName(Verzeichnis)
 
                 '**************************************************************
                 '  Suchen ob Originaldatei

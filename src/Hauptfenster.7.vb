@@ -15,11 +15,11 @@ Partial Public Class Hauptfenster
 		' the table's symbol data file, and releases the free numbers marked for that. It then
 		' saves the five sheets as PNG files. The Init lists are offset by one against the combo
 		' box: entry 1 belongs to the first table, and a SelectedIndex of -1 reads entry 0.
-		PBox12.Image = Bitmap.FromFile(Init.Sym12Bild_Datei.Item(CB_Usertabellen.SelectedIndex + 1))
-		PBox16.Image = Bitmap.FromFile(Init.Sym16Bild_Datei.Item(CB_Usertabellen.SelectedIndex + 1))
-		PBox20.Image = Bitmap.FromFile(Init.Sym20Bild_Datei.Item(CB_Usertabellen.SelectedIndex + 1))
-		PBox24.Image = Bitmap.FromFile(Init.Sym24Bild_Datei.Item(CB_Usertabellen.SelectedIndex + 1))
-		PBox28.Image = Bitmap.FromFile(Init.Sym28Bild_Datei.Item(CB_Usertabellen.SelectedIndex + 1))
+		PBox12.Image = Bitmap.FromFile(Init.Sym12Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
+		PBox16.Image = Bitmap.FromFile(Init.Sym16Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
+		PBox20.Image = Bitmap.FromFile(Init.Sym20Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
+		PBox24.Image = Bitmap.FromFile(Init.Sym24Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
+		PBox28.Image = Bitmap.FromFile(Init.Sym28Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
 
 		'
 		Dim g12 As New Bitmap(PBox12.Image.Width, PBox12.Image.Height)
@@ -52,13 +52,13 @@ Partial Public Class Hauptfenster
 		PBox24.Image.Dispose()
 		PBox28.Image.Dispose()
 		'
-		IO.File.Delete(Init.Sym12Bild_Datei.Item(CB_Usertabellen.SelectedIndex + 1))
+		IO.File.Delete(Init.Sym12Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
 		' From here until the Save calls at the end, the five sheets exist only in g12 to g28. The
 		' files are written again only after both grids have been processed.
-		IO.File.Delete(Init.Sym16Bild_Datei.Item(CB_Usertabellen.SelectedIndex + 1))
-		IO.File.Delete(Init.Sym20Bild_Datei.Item(CB_Usertabellen.SelectedIndex + 1))
-		IO.File.Delete(Init.Sym24Bild_Datei.Item(CB_Usertabellen.SelectedIndex + 1))
-		IO.File.Delete(Init.Sym28Bild_Datei.Item(CB_Usertabellen.SelectedIndex + 1))
+		IO.File.Delete(Init.Sym16Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
+		IO.File.Delete(Init.Sym20Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
+		IO.File.Delete(Init.Sym24Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
+		IO.File.Delete(Init.Sym28Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
 		'
 		ProgBar2()
 		'
@@ -1514,23 +1514,23 @@ Partial Public Class Hauptfenster
 		'
 		ProgBar2()
 		'
-		g12.Save(Init.Sym12Bild_Datei_PNG.Item(CB_Usertabellen.SelectedIndex + 1), ImageFormat.Png)
+		g12.Save(Init.Sym12Bild_Datei_PNG(CB_Usertabellen.SelectedIndex + 1), ImageFormat.Png)
 		' The sheets are saved only once, after both loops. All ticked symbols of both grids
 		' therefore reach disk in one write per size, always as PNG, whatever format the deleted
 		' file had.
-		g16.Save(Init.Sym16Bild_Datei_PNG.Item(CB_Usertabellen.SelectedIndex + 1), ImageFormat.Png)
-		g20.Save(Init.Sym20Bild_Datei_PNG.Item(CB_Usertabellen.SelectedIndex + 1), ImageFormat.Png)
-		g24.Save(Init.Sym24Bild_Datei_PNG.Item(CB_Usertabellen.SelectedIndex + 1), ImageFormat.Png)
-		g28.Save(Init.Sym28Bild_Datei_PNG.Item(CB_Usertabellen.SelectedIndex + 1), ImageFormat.Png)
+		g16.Save(Init.Sym16Bild_Datei_PNG(CB_Usertabellen.SelectedIndex + 1), ImageFormat.Png)
+		g20.Save(Init.Sym20Bild_Datei_PNG(CB_Usertabellen.SelectedIndex + 1), ImageFormat.Png)
+		g24.Save(Init.Sym24Bild_Datei_PNG(CB_Usertabellen.SelectedIndex + 1), ImageFormat.Png)
+		g28.Save(Init.Sym28Bild_Datei_PNG(CB_Usertabellen.SelectedIndex + 1), ImageFormat.Png)
 		'
 
-		Init.Sym12Bild_Datei.Item(CB_Usertabellen.SelectedIndex + 1) = Init.Sym12Bild_Datei_PNG.Item(CB_Usertabellen.SelectedIndex + 1)
+		Init.Sym12Bild_Datei(CB_Usertabellen.SelectedIndex + 1) = Init.Sym12Bild_Datei_PNG(CB_Usertabellen.SelectedIndex + 1)
 		' The table's sheet paths are switched to the PNG names just written. Later loads then
 		' read the new files and not the paths deleted at the start.
-		Init.Sym16Bild_Datei.Item(CB_Usertabellen.SelectedIndex + 1) = Init.Sym16Bild_Datei_PNG.Item(CB_Usertabellen.SelectedIndex + 1)
-		Init.Sym20Bild_Datei.Item(CB_Usertabellen.SelectedIndex + 1) = Init.Sym20Bild_Datei_PNG.Item(CB_Usertabellen.SelectedIndex + 1)
-		Init.Sym24Bild_Datei.Item(CB_Usertabellen.SelectedIndex + 1) = Init.Sym24Bild_Datei_PNG.Item(CB_Usertabellen.SelectedIndex + 1)
-		Init.Sym28Bild_Datei.Item(CB_Usertabellen.SelectedIndex + 1) = Init.Sym28Bild_Datei_PNG.Item(CB_Usertabellen.SelectedIndex + 1)
+		Init.Sym16Bild_Datei(CB_Usertabellen.SelectedIndex + 1) = Init.Sym16Bild_Datei_PNG(CB_Usertabellen.SelectedIndex + 1)
+		Init.Sym20Bild_Datei(CB_Usertabellen.SelectedIndex + 1) = Init.Sym20Bild_Datei_PNG(CB_Usertabellen.SelectedIndex + 1)
+		Init.Sym24Bild_Datei(CB_Usertabellen.SelectedIndex + 1) = Init.Sym24Bild_Datei_PNG(CB_Usertabellen.SelectedIndex + 1)
+		Init.Sym28Bild_Datei(CB_Usertabellen.SelectedIndex + 1) = Init.Sym28Bild_Datei_PNG(CB_Usertabellen.SelectedIndex + 1)
 		'
 		g_g12.Dispose()
 		' Only the Graphics objects are disposed here; the sheets were already written by the Save

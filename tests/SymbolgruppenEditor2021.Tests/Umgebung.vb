@@ -1,0 +1,88 @@
+Imports System.IO
+Imports Symbolgruppen_Editor2021
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Jeder Test arbeitet auf einer frischen Kopie von stubs/WDP, mit eigener Optionsdatei (XDG_CONFIG_HOME), und
+''' startet das Programm über die Standardinstanz von Hauptfenster, wie My.Application es tut.
+''' </summary>
+Public Class Umgebung
+    Implements IDisposable
+
+    Public ReadOnly Ordner As String = Path.Combine(Path.GetTempPath(), "sge_" & Guid.NewGuid.ToString("N"))
+    Public ReadOnly WDP As String = Path.Combine(Ordner, "WDP")
+
+    Public Sub New(Optional ByVal Optionen As String = "")
+        Dim Stubs As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until Directory.Exists(Path.Combine(Stubs, "stubs", "WDP"))
+            Stubs = Path.GetDirectoryName(Stubs)
+        Loop
+        Kopieren(Path.Combine(Stubs, "stubs", "WDP"), WDP)
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Ordner, "config"))
+        Directory.CreateDirectory(Path.Combine(Ordner, "config", "Symbolgruppen Editor 2021"))
+        File.WriteAllText(OptionsDatei, "<?xml version=""1.0""?><Daten><Abschnitt Name=""Option""><Eintrag Name=""WDP Verzeichnis"" Wert=""" & WDP & """ />" & Optionen & "</Abschnitt></Daten>")
+    End Sub
+
+    Public ReadOnly Property OptionsDatei As String
+        Get
+            Return Path.Combine(Ordner, "config", "Symbolgruppen Editor 2021", "SGE_Optionen.xml")
+        End Get
+    End Property
+
+    Private Shared Sub Kopieren(ByVal Quelle As String, ByVal Ziel As String)
+        Directory.CreateDirectory(Ziel)
+        For Each Datei As String In Directory.GetFiles(Quelle)
+            File.Copy(Datei, Path.Combine(Ziel, Path.GetFileName(Datei)))
+        Next
+        For Each Unterordner As String In Directory.GetDirectories(Quelle)
+            Kopieren(Unterordner, Path.Combine(Ziel, Path.GetFileName(Unterordner)))
+        Next
+    End Sub
+
+    ''' <summary>Startet das Programm: die Standardinstanz wird gezeigt und ihr Load läuft.</summary>
+    Public Function Starten() As Hauptfenster
+        Dim Fenster As Hauptfenster = Symbolgruppen_Editor2021.My.MyProject.Forms.Hauptfenster
+        Fenster.Show()
+        Application.DoEvents()
+        Return Fenster
+    End Function
+
+    ''' <summary>
+    ''' Beantwortet den nächsten modalen Dialog vom Typ T aus dem Test heraus: ein Timer findet ihn und führt
+    ''' Antwort aus (Werte setzen, OK klicken oder DialogResult setzen).
+    ''' </summary>
+    Public Shared Sub Beantworte(Of T As Form)(ByVal Antwort As Action(Of T))
+        Dim Uhr As New Timer With {.Interval = 100}
+        AddHandler Uhr.Tick, Sub()
+                                 For Each f As Form In Application.OpenForms
+                                     If TypeOf f Is T AndAlso f.Visible Then
+                                         Uhr.Stop()
+                                         Uhr.Dispose()
+                                         Antwort(CType(f, T))
+                                         Exit For
+                                     End If
+                                 Next
+                             End Sub
+        Uhr.Start()
+    End Sub
+
+    ''' <summary>Beantwortet die nächste MessageBox mit Ergebnis.</summary>
+    Public Shared Sub BeantworteMeldung(ByVal Ergebnis As DialogResult)
+        Beantworte(Of Form)(Sub(f)
+                                If f.Modal Then f.DialogResult = Ergebnis
+                            End Sub)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Dim Fenster As Hauptfenster = Symbolgruppen_Editor2021.My.MyProject.Forms.Hauptfenster
+        Init.ChangeSymbol = False
+        Init.ChangeTemplate = False
+        Fenster.Close()
+        Symbolgruppen_Editor2021.My.MyProject.Forms.Hauptfenster = Nothing
+        Try
+            Directory.Delete(Ordner, True)
+        Catch ex As IOException
+        End Try
+    End Sub
+End Class
