@@ -570,6 +570,8 @@ Partial Class Hauptfenster
         Me.ToolStrip1.Name = "ToolStrip1"
         Me.ToolStrip1.Size = New System.Drawing.Size(900, 25)
         Me.ToolStrip1.GripStyle = System.Windows.Forms.ToolStripGripStyle.Hidden
+        Me.ToolStrip1.CanOverflow = False
+        Me.ToolStrip1.LayoutStyle = System.Windows.Forms.ToolStripLayoutStyle.Flow
         Me.ToolStrip1.Font = New System.Drawing.Font("Microsoft Sans Serif", 7.5!)
         Me.ToolStrip1.TabIndex = 0
         '
@@ -687,7 +689,7 @@ Partial Class Hauptfenster
         'TS_Label_Warnung
         '
         Me.TS_Label_Warnung.Name = "TS_Label_Warnung"
-        Me.TS_Label_Warnung.Text = "WDP ist geöffnet: Tabellen gesperrt"
+        Me.TS_Label_Warnung.Text = "WDP aktiv"
         Me.TS_Label_Warnung.ForeColor = System.Drawing.Color.Red
         Me.TS_Label_Warnung.Visible = False
         Me.TS_SplitButton_Help.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripHepItemDEU, Me.ToolStripHepItemENG, Me.ToolStripHepItemFRE, Me.ToolStripHepItemDUT, Me.ToolStripHepItemDAN, Me.ToolStripHepItemNOR, Me.ToolStripHepItemITA, Me.ToolStripHepItemSPA, Me.ToolStripHepItemCAT})
