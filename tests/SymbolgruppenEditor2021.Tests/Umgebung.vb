@@ -54,24 +54,59 @@ Public Class Umgebung
     ''' </summary>
     Public Shared Sub Beantworte(Of T As Form)(ByVal Antwort As Action(Of T))
         Dim Uhr As New Timer With {.Interval = 100}
+        Dim Takte As Integer = 0
         AddHandler Uhr.Tick, Sub()
+                                 Takte += 1
                                  For Each f As Form In Application.OpenForms
-                                     If TypeOf f Is T AndAlso f.Visible Then
+                                     If TypeOf f Is T AndAlso f.Visible AndAlso Not TypeOf f Is Hauptfenster Then
                                          Uhr.Stop()
                                          Uhr.Dispose()
                                          Antwort(CType(f, T))
-                                         Exit For
+                                         Exit Sub
                                      End If
                                  Next
+                                 ' Kam der erwartete Dialog nicht, schließt ein anderer offener Dialog, damit der Test scheitert statt zu hängen.
+                                 If Takte > 50 Then
+                                     Uhr.Stop()
+                                     Uhr.Dispose()
+                                     For Each f As Form In Application.OpenForms
+                                         If f.Modal Then f.DialogResult = DialogResult.Cancel
+                                     Next
+                                 End If
                              End Sub
         Uhr.Start()
     End Sub
 
-    ''' <summary>Beantwortet die nächste MessageBox mit Ergebnis.</summary>
-    Public Shared Sub BeantworteMeldung(ByVal Ergebnis As DialogResult)
+    ''' <summary>Wählt im nächsten Dateidialog die Datei (Text des Namensfeldes, dann der Knopf „Open“).</summary>
+    Public Shared Sub BeantworteDateidialog(ByVal Datei As String)
         Beantworte(Of Form)(Sub(f)
-                                If f.Modal Then f.DialogResult = Ergebnis
+                                For Each c As Control In f.Controls
+                                    If TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then c.Text = Datei
+                                Next
+                                For Each c As Control In f.Controls
+                                    If TypeOf c Is Button AndAlso c.Text = "Open" Then CType(c, Button).PerformClick()
+                                Next
                             End Sub)
+    End Sub
+
+    ''' <summary>Ein einfarbiges Bild als PNG-Datei im Testordner.</summary>
+    Public Function Bilddatei(ByVal Name As String, ByVal Farbe As Color) As String
+        Dim Datei As String = Path.Combine(Ordner, Name & ".png")
+        Using b As New Bitmap(56, 56), g As Graphics = Graphics.FromImage(b)
+            g.Clear(Farbe)
+            b.Save(Datei, Imaging.ImageFormat.Png)
+        End Using
+        Return Datei
+    End Function
+
+    ''' <summary>Ein Mausklick auf ein Steuerelement, wie ihn Windows Forms meldet.</summary>
+    Public Shared Sub Klicke(ByVal c As Control, ByVal Taste As MouseButtons, ByVal x As Integer, ByVal y As Integer)
+        GetType(Control).GetMethod("OnMouseUp", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {New MouseEventArgs(Taste, 1, x, y, 0)})
+    End Sub
+
+    ''' <summary>Beantwortet die nächste MessageBox (oder einen anderen modalen Dialog) mit Ergebnis.</summary>
+    Public Shared Sub BeantworteMeldung(ByVal Ergebnis As DialogResult)
+        Beantworte(Of Form)(Sub(f) f.DialogResult = Ergebnis)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
