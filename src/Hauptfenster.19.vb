@@ -452,7 +452,8 @@ Partial Public Class Hauptfenster
         OpenFileDialog1.Title = "Symbol öffnen"
         OpenFileDialog1.Filter = "Symbol|*.xml"
         OpenFileDialog1.FileName = ""
-        OpenFileDialog1.InitialDirectory = If(LetzterVorlagenpfad <> "", Path.GetDirectoryName(Path.GetFullPath(LetzterVorlagenpfad & ".")), Symbolordner())
+        Directory.CreateDirectory(Symbolordner())
+        OpenFileDialog1.InitialDirectory = If(LetzterVorlagenpfad <> "" AndAlso Directory.Exists(LetzterVorlagenpfad), LetzterVorlagenpfad, Symbolordner())
         If OpenFileDialog1.ShowDialog(Me) = DialogResult.OK Then SymboleLaden(OpenFileDialog1.FileName)
     End Sub
 
@@ -476,14 +477,14 @@ Partial Public Class Hauptfenster
         MessageBox.Show(Me, "Exportiert nach " & Ziel, TE_Programname, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
-    ''' <summary>Eine exportierte ZIP-Datei in einen Ordner ihres Namens im gewählten Ordner entpacken und das Symbol laden.</summary>
+    ''' <summary>Eine exportierte ZIP-Datei in einen Ordner ihres Namens im gewählten Ordner (zuerst dem der ZIP-Datei) entpacken und das Symbol laden.</summary>
     Private Sub TS_Button_Import_Click(sender As Object, e As EventArgs) Handles TS_Button_Import.Click
         OpenFileDialog1.Title = "Symbol importieren"
         OpenFileDialog1.Filter = "ZIP|*.zip"
         OpenFileDialog1.FileName = ""
         If OpenFileDialog1.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
         FolderBrowserDialog1.Description = "Ordner für das importierte Symbol"
-        FolderBrowserDialog1.SelectedPath = If(NewImportZIPordner <> "", NewImportZIPordner, Symbolordner())
+        FolderBrowserDialog1.SelectedPath = If(NewImportZIPordner <> "", NewImportZIPordner, Path.GetDirectoryName(OpenFileDialog1.FileName))
         If FolderBrowserDialog1.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
         NewImportZIPordner = FolderBrowserDialog1.SelectedPath
         Dim Ziel As String = Path.Combine(NewImportZIPordner, Path.GetFileNameWithoutExtension(OpenFileDialog1.FileName))

@@ -19,6 +19,9 @@ Public Class Umgebung
             Stubs = Path.GetDirectoryName(Stubs)
         Loop
         Kopieren(Path.Combine(Stubs, "stubs", "WDP"), WDP)
+        ' Wie bei einem frischen Programmstart: was das Modul Init aus einem früheren Test noch hält, gilt nicht.
+        Init.LetzteVorlage = ""
+        Init.LetzterVorlagenpfad = ""
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Ordner, "config"))
         Directory.CreateDirectory(Path.Combine(Ordner, "config", "Symbolgruppen Editor 2021"))
         File.WriteAllText(OptionsDatei, "<?xml version=""1.0""?><Daten><Abschnitt Name=""Option""><Eintrag Name=""WDP Verzeichnis"" Wert=""" & WDP & """ />" & Optionen & "</Abschnitt></Daten>")
@@ -58,7 +61,7 @@ Public Class Umgebung
         AddHandler Uhr.Tick, Sub()
                                  Takte += 1
                                  For Each f As Form In Application.OpenForms
-                                     If TypeOf f Is T AndAlso f.Visible AndAlso Not TypeOf f Is Hauptfenster Then
+                                     If TypeOf f Is T AndAlso f.Visible AndAlso f.Modal Then
                                          Uhr.Stop()
                                          Uhr.Dispose()
                                          Antwort(CType(f, T))
@@ -79,14 +82,16 @@ Public Class Umgebung
 
     ''' <summary>Wählt im nächsten Dateidialog die Datei (Text des Namensfeldes, dann der Knopf „Open“).</summary>
     Public Shared Sub BeantworteDateidialog(ByVal Datei As String)
-        Beantworte(Of Form)(Sub(f)
-                                For Each c As Control In f.Controls
-                                    If TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then c.Text = Datei
-                                Next
-                                For Each c As Control In f.Controls
-                                    If TypeOf c Is Button AndAlso c.Text = "Open" Then CType(c, Button).PerformClick()
-                                Next
-                            End Sub)
+        Beantworte(Of Form)(Sub(f) WähleDatei(f, Datei))
+    End Sub
+
+    Public Shared Sub WähleDatei(ByVal Dialog As Form, ByVal Datei As String)
+        For Each c As Control In Dialog.Controls
+            If TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then c.Text = Datei
+        Next
+        For Each c As Control In Dialog.Controls
+            If TypeOf c Is Button AndAlso c.Text = "Open" Then CType(c, Button).PerformClick()
+        Next
     End Sub
 
     ''' <summary>Ein einfarbiges Bild als PNG-Datei im Testordner.</summary>
@@ -115,6 +120,9 @@ Public Class Umgebung
         Init.ChangeTemplate = False
         Fenster.Close()
         Symbolgruppen_Editor2021.My.MyProject.Forms.Hauptfenster = Nothing
+        For Each Offen As Form In Application.OpenForms.Cast(Of Form).ToArray
+            Offen.Close()
+        Next
         Try
             Directory.Delete(Ordner, True)
         Catch ex As IOException
