@@ -482,6 +482,8 @@ Partial Public Class Hauptfenster
         OpenFileDialog1.Title = "Symbol importieren"
         OpenFileDialog1.Filter = "ZIP|*.zip"
         OpenFileDialog1.FileName = ""
+        Directory.CreateDirectory(Symbolordner())
+        OpenFileDialog1.InitialDirectory = Symbolordner()
         If OpenFileDialog1.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
         FolderBrowserDialog1.Description = "Ordner für das importierte Symbol"
         FolderBrowserDialog1.SelectedPath = If(NewImportZIPordner <> "", NewImportZIPordner, Path.GetDirectoryName(OpenFileDialog1.FileName))

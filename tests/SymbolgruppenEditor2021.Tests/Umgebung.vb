@@ -13,6 +13,11 @@ Public Class Umgebung
     Public ReadOnly Ordner As String = Path.Combine(Path.GetTempPath(), "sge_" & Guid.NewGuid.ToString("N"))
     Public ReadOnly WDP As String = Path.Combine(Ordner, "WDP")
 
+    ''' <summary>Windows Forms setzt sonst seinen SynchronizationContext: xunit ließe dann Fortsetzungen in der Schleife eines Dialogs laufen.</summary>
+    Shared Sub New()
+        WindowsFormsSynchronizationContext.AutoInstall = False
+    End Sub
+
     Public Sub New(Optional ByVal Optionen As String = "")
         Dim Stubs As String = AppDomain.CurrentDomain.BaseDirectory
         Do Until Directory.Exists(Path.Combine(Stubs, "stubs", "WDP"))
@@ -24,7 +29,7 @@ Public Class Umgebung
         Init.LetzterVorlagenpfad = ""
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Ordner, "config"))
         Directory.CreateDirectory(Path.Combine(Ordner, "config", "Symbolgruppen Editor 2021"))
-        File.WriteAllText(OptionsDatei, "<?xml version=""1.0""?><Daten><Abschnitt Name=""Option""><Eintrag Name=""WDP Verzeichnis"" Wert=""" & WDP & """ />" & Optionen & "</Abschnitt></Daten>")
+        File.WriteAllText(OptionsDatei, "<?xml version=""1.0""?><Daten><Abschnitt Name=""Option""><Eintrag Name=""WDP Verzeichnis"" Wert=""" & WDP & """ /><Eintrag Name=""Bildordner"" Wert=""" & Ordner & """ />" & Optionen & "</Abschnitt></Daten>")
     End Sub
 
     Public ReadOnly Property OptionsDatei As String
@@ -58,13 +63,24 @@ Public Class Umgebung
     Public Shared Sub Beantworte(Of T As Form)(ByVal Antwort As Action(Of T))
         Dim Uhr As New Timer With {.Interval = 100}
         Dim Takte As Integer = 0
+        Dim Beantwortet As T = Nothing
         AddHandler Uhr.Tick, Sub()
                                  Takte += 1
-                                 For Each f As Form In Application.OpenForms
-                                     If TypeOf f Is T AndAlso f.Visible AndAlso f.Modal Then
+                                 ' Eine Antwort, die kam, bevor der Dialog in seiner Schleife war, geht verloren: dann noch einmal.
+                                 If Beantwortet IsNot Nothing Then
+                                     If Not Beantwortet.Visible Then
                                          Uhr.Stop()
                                          Uhr.Dispose()
-                                         Antwort(CType(f, T))
+                                     ElseIf Takte Mod 5 = 0 Then
+                                         Antwort(Beantwortet)
+                                     End If
+                                     Exit Sub
+                                 End If
+                                 For Each f As Form In Application.OpenForms
+                                     If TypeOf f Is T AndAlso f.Visible AndAlso f.Modal Then
+                                         Beantwortet = CType(f, T)
+                                         Takte = 0
+                                         Antwort(Beantwortet)
                                          Exit Sub
                                      End If
                                  Next
@@ -81,8 +97,16 @@ Public Class Umgebung
     End Sub
 
     ''' <summary>Wählt im nächsten Dateidialog die Datei (Text des Namensfeldes, dann der Knopf „Open“).</summary>
-    Public Shared Sub BeantworteDateidialog(ByVal Datei As String)
-        Beantworte(Of Form)(Sub(f) WähleDatei(f, Datei))
+    Public Shared Sub BeantworteDateidialog(ByVal Datei As String, Optional ByVal Danach As Action = Nothing)
+        Dim Offen As Stopwatch = Nothing
+        ' Der Dateidialog von Mono erzeugt im Hintergrund Vorschaubilder; wer ihn sofort schließt, verklemmt ihn.
+        Beantworte(Of Form)(Sub(f)
+                                If Offen Is Nothing Then Offen = Stopwatch.StartNew
+                                If Offen.ElapsedMilliseconds < 900 Then Exit Sub
+                                If Danach IsNot Nothing Then Danach()
+                                Danach = Nothing
+                                WähleDatei(f, Datei)
+                            End Sub)
     End Sub
 
     Public Shared Sub WähleDatei(ByVal Dialog As Form, ByVal Datei As String)
@@ -96,7 +120,8 @@ Public Class Umgebung
 
     ''' <summary>Ein einfarbiges Bild als PNG-Datei im Testordner.</summary>
     Public Function Bilddatei(ByVal Name As String, ByVal Farbe As Color) As String
-        Dim Datei As String = Path.Combine(Ordner, Name & ".png")
+        Directory.CreateDirectory(Path.Combine(Ordner, "Bilder"))
+        Dim Datei As String = Path.Combine(Ordner, "Bilder", Name & ".png")
         Using b As New Bitmap(56, 56), g As Graphics = Graphics.FromImage(b)
             g.Clear(Farbe)
             b.Save(Datei, Imaging.ImageFormat.Png)
