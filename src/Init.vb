@@ -266,7 +266,7 @@ Public Module Init
         Return ColorTranslator.FromHtml(FarbenHex(138))
     End Function
 
-#Region "DAT-Datei einer Symboltabelle: Zeilen 'Gruppe|Typ|Nummer|Name|Frei|Bild', Kopfzeile '#Beschreibung|Text'"
+#Region "DAT-Datei einer Symboltabelle: Zeilen 'Gruppe|Typ|Nummer|Name|Frei|Bild|Zustand', Kopfzeile '#Beschreibung|Text'"
     Public Function TableBeschreibungRead(ByVal NameDAT As String) As String
         For Each Zeile As String In File.ReadAllLines(NameDAT, Text.Encoding.Default)
             If Zeile.StartsWith("#Beschreibung|") Then Return Zeile.Substring(14)
@@ -274,16 +274,25 @@ Public Module Init
         Return ""
     End Function
 
-    ''' <summary>Ersetzt den Eintrag der Symbolnummer durch einen Löscheintrag (oder hängt ihn an).</summary>
+    ''' <summary>Ersetzt den Eintrag der Symbolnummer (oder hängt ihn an); der Zustand des Platzes bleibt.</summary>
     Public Sub SymbolnummerClearWrite(ByVal NameDAT As String, ByVal Gruppe As String, ByVal Typ As String, ByVal Nummer As String, ByVal Name As String, ByVal Frei As String, ByVal Bild As Integer)
-        Dim Zeilen As List(Of String) = DATZeilenOhne(NameDAT, Nummer)
-        Zeilen.Add(String.Join("|", {Gruppe, Typ, Nummer, Name, Frei, Bild.ToString}))
+        Dim Zeilen As New List(Of String)(File.ReadAllLines(NameDAT, Text.Encoding.Default))
+        Dim i As Integer = DATZeile(Zeilen, Nummer)
+        Dim Zustand As String = If(i >= 0 AndAlso Split(Zeilen(i), "|").Length > 6, Split(Zeilen(i), "|")(6), "0")
+        Dim Eintrag As String = String.Join("|", {Gruppe, Typ, CInt(Nummer).ToString("0000"), Name, Frei, Bild.ToString, Zustand})
+        If i >= 0 Then Zeilen(i) = Eintrag Else Zeilen.Add(Eintrag)
         File.WriteAllLines(NameDAT, Zeilen, Text.Encoding.Default)
     End Sub
 
-    ''' <summary>Gibt die Symbolnummer frei: ihr Eintrag wird entfernt.</summary>
+    ''' <summary>Gibt die Symbolnummer frei: ihr Eintrag verliert die Markierung als freies Symbol.</summary>
     Public Sub SymbolnummerFreeClear(ByVal NameDAT As String, ByVal Nummer As String)
-        File.WriteAllLines(NameDAT, DATZeilenOhne(NameDAT, Nummer), Text.Encoding.Default)
+        Dim Zeilen As New List(Of String)(File.ReadAllLines(NameDAT, Text.Encoding.Default))
+        Dim i As Integer = DATZeile(Zeilen, Nummer)
+        If i < 0 Then Exit Sub
+        Dim Felder() As String = Split(Zeilen(i), "|")
+        If Felder.Length > 4 Then Felder(4) = "0"
+        Zeilen(i) = String.Join("|", Felder)
+        File.WriteAllLines(NameDAT, Zeilen, Text.Encoding.Default)
     End Sub
 
     ''' <summary>Entfernt leere Zeilen und Einträge ohne Nummer.</summary>
@@ -295,13 +304,9 @@ Public Module Init
         File.WriteAllLines(NameDAT, Zeilen, Text.Encoding.Default)
     End Sub
 
-    Private Function DATZeilenOhne(ByVal NameDAT As String, ByVal Nummer As String) As List(Of String)
-        Dim Zeilen As New List(Of String)
-        For Each Zeile As String In File.ReadAllLines(NameDAT, Text.Encoding.Default)
-            Dim Felder() As String = Split(Zeile, "|")
-            If Not (Felder.Length > 2 AndAlso Not Zeile.StartsWith("#") AndAlso Val(Felder(2)) = Val(Nummer)) Then Zeilen.Add(Zeile)
-        Next
-        Return Zeilen
+    ''' <summary>Index der Zeile mit der Symbolnummer, -1 ohne.</summary>
+    Private Function DATZeile(ByVal Zeilen As List(Of String), ByVal Nummer As String) As Integer
+        Return Zeilen.FindIndex(Function(Zeile) Not Zeile.StartsWith("#") AndAlso Split(Zeile, "|").Length > 2 AndAlso Val(Split(Zeile, "|")(2)) = Val(Nummer))
     End Function
 #End Region
 

@@ -143,8 +143,14 @@ Public Class Umgebung
         Dim Fenster As Hauptfenster = Symbolgruppen_Editor2021.My.MyProject.Forms.Hauptfenster
         Init.ChangeSymbol = False
         Init.ChangeTemplate = False
-        Fenster.Close()
-        Symbolgruppen_Editor2021.My.MyProject.Forms.Hauptfenster = Nothing
+        ' Mono löscht beim Entsorgen die Auswahl der Tabellen und meldet SelectionChanged an Tabellen, die schon entsorgt sind.
+        Try
+            Fenster.Close()
+            Symbolgruppen_Editor2021.My.MyProject.Forms.Hauptfenster = Nothing
+        Catch ex As Exception When ex.StackTrace.Contains("Dispose")
+            Dim Formulare As Object = Symbolgruppen_Editor2021.My.MyProject.Forms
+            Formulare.GetType.GetField("m_Hauptfenster", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public).SetValue(Formulare, Nothing)
+        End Try
         For Each Offen As Form In Application.OpenForms.Cast(Of Form).ToArray
             Offen.Close()
         Next
