@@ -2716,7 +2716,7 @@ Partial Class Hauptfenster
         Me.PB_Sy0.Size = New System.Drawing.Size(150, 570)
         Me.PB_Sy0.TabIndex = 162
         Me.PB_Sy0.Visible = False
-        Me.PB_Sy0.BackgroundImage = Platzhalter(150, 570)
+        Me.PB_Sy0.BackgroundImage = Platzhalter(150, 570, Standardfarbe())
         '
         'PB_Sy1
         '
@@ -2725,7 +2725,7 @@ Partial Class Hauptfenster
         Me.PB_Sy1.Size = New System.Drawing.Size(150, 570)
         Me.PB_Sy1.TabIndex = 163
         Me.PB_Sy1.Visible = False
-        Me.PB_Sy1.BackgroundImage = Platzhalter(150, 570)
+        Me.PB_Sy1.BackgroundImage = Platzhalter(150, 570, Standardfarbe())
         '
         'PB_Sy2
         '
@@ -2734,7 +2734,7 @@ Partial Class Hauptfenster
         Me.PB_Sy2.Size = New System.Drawing.Size(150, 570)
         Me.PB_Sy2.TabIndex = 164
         Me.PB_Sy2.Visible = False
-        Me.PB_Sy2.BackgroundImage = Platzhalter(150, 570)
+        Me.PB_Sy2.BackgroundImage = Platzhalter(150, 570, Standardfarbe())
         '
         'PB_Sy3
         '
@@ -2743,7 +2743,7 @@ Partial Class Hauptfenster
         Me.PB_Sy3.Size = New System.Drawing.Size(150, 570)
         Me.PB_Sy3.TabIndex = 165
         Me.PB_Sy3.Visible = False
-        Me.PB_Sy3.BackgroundImage = Platzhalter(150, 570)
+        Me.PB_Sy3.BackgroundImage = Platzhalter(150, 570, Standardfarbe())
         '
         'PB_Sy4
         '
@@ -2752,7 +2752,7 @@ Partial Class Hauptfenster
         Me.PB_Sy4.Size = New System.Drawing.Size(150, 570)
         Me.PB_Sy4.TabIndex = 166
         Me.PB_Sy4.Visible = False
-        Me.PB_Sy4.BackgroundImage = Platzhalter(150, 570)
+        Me.PB_Sy4.BackgroundImage = Platzhalter(150, 570, Standardfarbe())
         '
         'PB_Sy5
         '
@@ -2761,7 +2761,7 @@ Partial Class Hauptfenster
         Me.PB_Sy5.Size = New System.Drawing.Size(150, 570)
         Me.PB_Sy5.TabIndex = 167
         Me.PB_Sy5.Visible = False
-        Me.PB_Sy5.BackgroundImage = Platzhalter(150, 570)
+        Me.PB_Sy5.BackgroundImage = Platzhalter(150, 570, Standardfarbe())
         '
         'PB_Sy6
         '
@@ -2770,7 +2770,7 @@ Partial Class Hauptfenster
         Me.PB_Sy6.Size = New System.Drawing.Size(150, 570)
         Me.PB_Sy6.TabIndex = 168
         Me.PB_Sy6.Visible = False
-        Me.PB_Sy6.BackgroundImage = Platzhalter(150, 570)
+        Me.PB_Sy6.BackgroundImage = Platzhalter(150, 570, Standardfarbe())
         '
         'PB_Sy7
         '
@@ -2779,7 +2779,7 @@ Partial Class Hauptfenster
         Me.PB_Sy7.Size = New System.Drawing.Size(150, 570)
         Me.PB_Sy7.TabIndex = 169
         Me.PB_Sy7.Visible = False
-        Me.PB_Sy7.BackgroundImage = Platzhalter(150, 570)
+        Me.PB_Sy7.BackgroundImage = Platzhalter(150, 570, Standardfarbe())
         '
         'PB_Sy8
         '
@@ -2788,7 +2788,7 @@ Partial Class Hauptfenster
         Me.PB_Sy8.Size = New System.Drawing.Size(150, 570)
         Me.PB_Sy8.TabIndex = 170
         Me.PB_Sy8.Visible = False
-        Me.PB_Sy8.BackgroundImage = Platzhalter(150, 570)
+        Me.PB_Sy8.BackgroundImage = Platzhalter(150, 570, Standardfarbe())
         '
         'PBoxAnzeige
         '
@@ -3749,8 +3749,11 @@ Partial Class Hauptfenster
     End Sub
 
     ''' <summary>Die Bilder des Programms fehlen: leere Platzhalter in der Größe, in der der Code sie liest.</summary>
-    Private Shared Function Platzhalter(ByVal Breite As Integer, ByVal Höhe As Integer) As System.Drawing.Bitmap
-        Return New System.Drawing.Bitmap(Breite, Höhe)
+    ''' <summary>Leeres Platzhalterbild; die leeren Vorlagen PB_Sy0 … PB_Sy8 tragen den Hintergrund der Symboltabellen.</summary>
+    Private Shared Function Platzhalter(ByVal Breite As Integer, ByVal Höhe As Integer, Optional ByVal Hintergrund As System.Drawing.Color = Nothing) As System.Drawing.Bitmap
+        Dim Bild As New System.Drawing.Bitmap(Breite, Höhe)
+        If Not Hintergrund.IsEmpty Then System.Drawing.Graphics.FromImage(Bild).Clear(Hintergrund)
+        Return Bild
     End Function
 
     Private Shared Function Platzhalterbilder(ByVal Anzahl As Integer, ByVal Breite As Integer, ByVal Höhe As Integer) As System.Drawing.Image()
