@@ -240,13 +240,13 @@ Public Module Init
         Return (Wert And (1 << Bit)) <> 0
     End Function
 
-    ''' <summary>Flex-Markierung: Bit 0 dehnt in X, Bit 1 in Y.</summary>
-    Public Function IsFlexX_Bit(ByVal Flex As Integer) As Boolean
-        Return IsBitSet(Flex, 0)
+    ''' <summary>Flex-Markierung: Bit 0 dehnt in X, Bit 1 in Y; 1 gesetzt, 0 nicht (Wert der Attribute FlexibleX, FlexibleY).</summary>
+    Public Function IsFlexX_Bit(ByVal Flex As Integer) As Integer
+        Return If(IsBitSet(Flex, 0), 1, 0)
     End Function
 
-    Public Function IsFlexY_Bit(ByVal Flex As Integer) As Boolean
-        Return IsBitSet(Flex, 1)
+    Public Function IsFlexY_Bit(ByVal Flex As Integer) As Integer
+        Return If(IsBitSet(Flex, 1), 1, 0)
     End Function
 #End Region
 

@@ -26,6 +26,7 @@ Public Class Umgebung
         Kopieren(Path.Combine(Stubs, "stubs", "WDP"), WDP)
         ' Wie bei einem frischen Programmstart: was das Modul Init aus einem früheren Test noch hält, gilt nicht.
         Init.LetzteVorlage = ""
+        Init.Beta = False
         Init.LetzterVorlagenpfad = ""
         Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Path.Combine(Ordner, "config"))
         Directory.CreateDirectory(Path.Combine(Ordner, "config", "Symbolgruppen Editor 2021"))
