@@ -49,6 +49,11 @@ Public Class TemplateTests
                                                       d.ButtonOK.PerformClick()
                                                   End Sub)
             f.ButtonICO.PerformClick()
+            Umgebung.Beantworte(Of NoTabelCheck)(Sub(d)
+                                                     d.CheckedListTabellen.SetItemChecked(d.CheckedListTabellen.Items.IndexOf("EU"), True)
+                                                     d.ButtonOK.PerformClick()
+                                                 End Sub)
+            GetType(DataGridView).GetMethod("OnCellMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DGV_Group, {New DataGridViewCellMouseEventArgs(3, 0, 1, 1, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))})
             Umgebung.Beantworte(Of NeuesTemplateDimension)(Sub(d)
                                                                d.NumericX.Value = 3
                                                                d.NumericY.Value = 2
@@ -69,6 +74,7 @@ Public Class TemplateTests
 
             Dim Neu As XElement = Gruppe(Template(u, "US"), "Neu")
             Assert.Equal(Symbol, Neu.@GroupSymNr)
+            Assert.Equal("EU", Neu.Element("NotForSym").Value)
             Dim SG As XElement = Neu.Element("SymbolGroup")
             Assert.Equal({"3", "2", "X"}, {SG.@DimensionX, SG.@DimensionY, SG.@Flexible})
             Assert.Equal("0364", Zellen(SG.Element("Main"))("1,1"))
