@@ -8,19 +8,19 @@ Public Class FreiBelegtTests
     End Function
 
     ''' <summary>Ein Mausklick in die Spalte der Zeile mit der Symbolnummer, wie ihn die Tabelle meldet.</summary>
-    Private Shared Sub Markiere(ByVal Tabelle As DataGridView, ByVal Nummer As String, ByVal Spalte As Integer)
+    Friend Shared Sub Markiere(ByVal Tabelle As DataGridView, ByVal Nummer As String, ByVal Spalte As Integer)
         Dim Zeile As Integer = Nummern(Tabelle).IndexOf(Nummer)
         GetType(DataGridView).GetMethod("OnCellMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Tabelle, {New DataGridViewCellMouseEventArgs(Spalte, Zeile, 1, 1, New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0))})
     End Sub
 
-    Private Shared Function Öffne(ByVal u As Umgebung) As Hauptfenster
+    Friend Shared Function Öffne(ByVal u As Umgebung) As Hauptfenster
         Dim f As Hauptfenster = u.Starten()
         TabellenTests.WähleTabelle(f, "US")
         f.TS_Button_Clear.PerformClick()
         Return f
     End Function
 
-    Private Shared Function Blattpixel(ByVal u As Umgebung, ByVal Größe As Integer, ByVal Nummer As Integer) As Integer
+    Friend Shared Function Blattpixel(ByVal u As Umgebung, ByVal Größe As Integer, ByVal Nummer As Integer) As Integer
         Using Blatt As New Bitmap(Path.Combine(u.WDP, "Symbole", "US", "US" & Größe & "_v11.PNG"))
             Return Blatt.GetPixel(Symbol.Matrix(Nummer).xMatrix * (Größe + 1) + Größe \ 2, Symbol.Matrix(Nummer).yMatrix * (Größe + 1) + Größe \ 2).ToArgb
         End Using

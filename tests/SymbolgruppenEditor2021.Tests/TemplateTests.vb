@@ -18,7 +18,7 @@ Public Class TemplateTests
         GetType(DataGridView).GetMethod("OnCellContentClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Tabelle, {New DataGridViewCellEventArgs(Spalte, Zeile)})
     End Sub
 
-    Private Shared Sub Speichern(ByVal f As Hauptfenster)
+    Friend Shared Sub Speichern(ByVal f As Hauptfenster)
         Umgebung.BeantworteMeldung(DialogResult.OK)
         f.Button_Save.PerformClick()
     End Sub

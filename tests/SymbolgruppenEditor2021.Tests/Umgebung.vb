@@ -77,7 +77,8 @@ Public Class Umgebung
                                      End If
                                      Exit Sub
                                  End If
-                                 For Each f As Form In Application.OpenForms
+                                 ' Der oberste, zuletzt geöffnete Dialog: aus einem Dialog heraus kann ein weiterer modal aufgehen.
+                                 For Each f As Form In Application.OpenForms.Cast(Of Form).Reverse
                                      If TypeOf f Is T AndAlso f.Visible AndAlso f.Modal Then
                                          Beantwortet = CType(f, T)
                                          Takte = 0
@@ -140,7 +141,24 @@ Public Class Umgebung
         Beantworte(Of Form)(Sub(f) f.DialogResult = Ergebnis)
     End Sub
 
+    ''' <summary>Schließt das Programm (ohne Rückfrage) und startet es neu, wie ein Benutzer es täte.</summary>
+    Public Function Neustart() As Hauptfenster
+        Schließen()
+        Return Starten()
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
+        Schließen()
+        For Each Offen As Form In Application.OpenForms.Cast(Of Form).ToArray
+            Offen.Close()
+        Next
+        Try
+            Directory.Delete(Ordner, True)
+        Catch ex As IOException
+        End Try
+    End Sub
+
+    Private Shared Sub Schließen()
         Dim Fenster As Hauptfenster = Symbolgruppen_Editor2021.My.MyProject.Forms.Hauptfenster
         Init.ChangeSymbol = False
         Init.ChangeTemplate = False
@@ -151,13 +169,6 @@ Public Class Umgebung
         Catch ex As Exception When ex.StackTrace.Contains("Dispose")
             Dim Formulare As Object = Symbolgruppen_Editor2021.My.MyProject.Forms
             Formulare.GetType.GetField("m_Hauptfenster", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance Or Reflection.BindingFlags.Public).SetValue(Formulare, Nothing)
-        End Try
-        For Each Offen As Form In Application.OpenForms.Cast(Of Form).ToArray
-            Offen.Close()
-        Next
-        Try
-            Directory.Delete(Ordner, True)
-        Catch ex As IOException
         End Try
     End Sub
 End Class
