@@ -65,6 +65,35 @@ Public Class TabellenTests
         End Using
     End Sub
 
+    ''' <summary>Läuft ein Prozess namens WDP, sperrt Timer2 die Tabellenansichten und schließt Neue_UT; endet er, gibt er sie frei.</summary>
+    <Fact>
+    Public Sub Laufendes_WDP_sperrt_die_Tabellenansichten()
+        Using u As New Umgebung
+            Dim f As Hauptfenster = u.Starten()
+            Dim Programm As String = Path.Combine(Directory.CreateDirectory(Path.Combine(u.Ordner, "bin")).FullName, "WDP")
+            File.Copy("/bin/sleep", Programm)
+            Dim Warten = Function(Bedingung As Func(Of Boolean)) As Boolean
+                             Dim Uhr As Stopwatch = Stopwatch.StartNew
+                             Do Until Bedingung() Or Uhr.ElapsedMilliseconds > 6000
+                                 Application.DoEvents()
+                                 Threading.Thread.Sleep(50)
+                             Loop
+                             Return Bedingung()
+                         End Function
+            Using WDP As Process = Process.Start(New ProcessStartInfo(Programm, "30") With {.UseShellExecute = False})
+                Try
+                    Symbolgruppen_Editor2021.My.MyProject.Forms.Neue_UT.Show()
+                    Assert.True(Warten(Function() Not f.TS_Button_Tabelle.Enabled))
+                    Assert.False(f.PanelSzT.Enabled)
+                    Assert.False(Symbolgruppen_Editor2021.My.MyProject.Forms.Neue_UT.Visible)
+                Finally
+                    WDP.Kill()
+                End Try
+            End Using
+            Assert.True(Warten(Function() f.TS_Button_Tabelle.Enabled))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Übertrag_zeichnet_das_Symbol_in_die_Tabelle()
         Using u As New Umgebung
