@@ -1,6 +1,6 @@
 ''' <summary>Vorschau des Bildes aus der Zwischenablage; OK setzt Einfügen_Ok.</summary>
 Public Class Einfügen
-    Inherits System.Windows.Forms.Form
+    Inherits Festdialog
 
     Friend WithEvents LabelMessage As New Label With {.Location = New Point(10, 10), .Size = New Size(300, 32)}
     Friend WithEvents PBoxZwischenablage As New PictureBox With {.Location = New Point(10, 45), .Size = New Size(300, 230), .BackgroundImageLayout = ImageLayout.Zoom, .BorderStyle = BorderStyle.FixedSingle}
@@ -9,11 +9,6 @@ Public Class Einfügen
 
     Public Sub New()
         ClientSize = New Size(320, 322)
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        MaximizeBox = False
-        MinimizeBox = False
-        ShowInTaskbar = False
-        StartPosition = FormStartPosition.CenterParent
         AcceptButton = ButtonOK
         CancelButton = ButtonAbbrechen
         Controls.AddRange({LabelMessage, PBoxZwischenablage, ButtonOK, ButtonAbbrechen})

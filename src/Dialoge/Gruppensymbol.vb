@@ -1,6 +1,6 @@
 ''' <summary>Wahl des Symbols einer Gruppe: liest und setzt Gruppensymbolnummer, einen Schlüssel von ImageListTreeGesamt.</summary>
 Public Class Gruppensymbol
-    Inherits System.Windows.Forms.Form
+    Inherits Festdialog
 
     Friend WithEvents ListViewSymbole As New ListView With {.Location = New Point(10, 10), .Size = New Size(420, 300), .View = View.LargeIcon, .MultiSelect = False, .HideSelection = False}
     Friend WithEvents ButtonOK As New Button With {.Text = "OK", .Location = New Point(260, 318), .Size = New Size(80, 28), .DialogResult = DialogResult.OK}
@@ -9,11 +9,6 @@ Public Class Gruppensymbol
     Public Sub New()
         ClientSize = New Size(440, 355)
         Text = "Gruppensymbol"
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        MaximizeBox = False
-        MinimizeBox = False
-        ShowInTaskbar = False
-        StartPosition = FormStartPosition.CenterParent
         AcceptButton = ButtonOK
         CancelButton = ButtonAbbrechen
         Controls.AddRange({ListViewSymbole, ButtonOK, ButtonAbbrechen})

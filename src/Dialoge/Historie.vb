@@ -6,7 +6,7 @@ Imports System.IO
 ''' in ihre Tabelle zurückgeschrieben werden.
 ''' </summary>
 Public Class Historie
-    Inherits System.Windows.Forms.Form
+    Inherits Festdialog
 
     Friend WithEvents ListBoxVerlauf As New ListBox With {.Location = New Point(10, 25), .Size = New Size(330, 250)}
     Friend WithEvents TextBoxInhalt As New TextBox With {.Location = New Point(350, 25), .Size = New Size(300, 250), .Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Vertical}
@@ -17,11 +17,6 @@ Public Class Historie
     Public Sub New()
         ClientSize = New Size(660, 430)
         Text = "Verlauf"
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        MaximizeBox = False
-        MinimizeBox = False
-        ShowInTaskbar = False
-        StartPosition = FormStartPosition.CenterParent
         CancelButton = ButtonSchließen
         Controls.Add(New Label With {.Text = "Protokolle", .Location = New Point(10, 6), .Size = New Size(300, 16)})
         Controls.Add(New Label With {.Text = "Sicherungen", .Location = New Point(10, 281), .Size = New Size(300, 16)})

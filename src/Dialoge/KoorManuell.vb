@@ -3,7 +3,7 @@
 ''' Bit 4 … 7 die Kantenmitten im Uhrzeigersinn ab oben (so dreht und spiegelt sie Rotate_Mirror).
 ''' </summary>
 Public Class KoorManuell
-    Inherits System.Windows.Forms.Form
+    Inherits Festdialog
 
     Friend Punkte(7) As CheckBox
     Friend WithEvents ButtonOK As New Button With {.Text = "OK", .Location = New Point(10, 130), .Size = New Size(80, 28), .DialogResult = DialogResult.OK}
@@ -15,11 +15,6 @@ Public Class KoorManuell
 
     Public Sub New()
         ClientSize = New Size(185, 165)
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        MaximizeBox = False
-        MinimizeBox = False
-        ShowInTaskbar = False
-        StartPosition = FormStartPosition.CenterParent
         AcceptButton = ButtonOK
         CancelButton = ButtonAbbrechen
         For b As Integer = 0 To 7

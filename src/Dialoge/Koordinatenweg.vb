@@ -1,6 +1,6 @@
 ''' <summary>Koordinatenweg über alle Felder: je Feld die acht Koordinatenpunkte wie in KoorManuell.</summary>
 Public Class Koordinatenweg
-    Inherits System.Windows.Forms.Form
+    Inherits Festdialog
 
     Friend WithEvents DGV_Weg As New DataGridView With {.Location = New Point(10, 10), .Size = New Size(430, 300), .AllowUserToAddRows = False, .AllowUserToDeleteRows = False, .RowHeadersVisible = False}
     Friend WithEvents ButtonOK As New Button With {.Text = "OK", .Location = New Point(270, 318), .Size = New Size(80, 28), .DialogResult = DialogResult.OK}
@@ -9,11 +9,6 @@ Public Class Koordinatenweg
     Public Sub New()
         ClientSize = New Size(450, 355)
         Text = "Koordinatenweg"
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        MaximizeBox = False
-        MinimizeBox = False
-        ShowInTaskbar = False
-        StartPosition = FormStartPosition.CenterParent
         AcceptButton = ButtonOK
         CancelButton = ButtonAbbrechen
         DGV_Weg.Columns.Add("Feld", "Feld")

@@ -5,7 +5,7 @@ Imports System.IO
 ''' Neue_UT.Kuerzel nennt nach OK die neue Tabelle.
 ''' </summary>
 Public Class Neue_UT
-    Inherits System.Windows.Forms.Form
+    Inherits Festdialog
 
     Friend WithEvents TextBoxKuerzel As New TextBox With {.Location = New Point(110, 10), .Size = New Size(80, 22), .MaxLength = 8}
     Friend WithEvents TextBoxBeschreibung As New TextBox With {.Location = New Point(110, 38), .Size = New Size(220, 22)}
@@ -16,11 +16,6 @@ Public Class Neue_UT
     Public Sub New()
         ClientSize = New Size(340, 106)
         Text = "Neue User-Symboltabelle"
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        MaximizeBox = False
-        MinimizeBox = False
-        ShowInTaskbar = False
-        StartPosition = FormStartPosition.CenterParent
         AcceptButton = ButtonOK
         CancelButton = ButtonAbbrechen
         Controls.Add(New Label With {.Text = "Kürzel", .Location = New Point(10, 13), .Size = New Size(95, 18)})

@@ -1,6 +1,6 @@
 ''' <summary>Abmessung einer Symbolgruppe: zeigt XAusdehnung und YAusdehnung und gibt sie mit OK zurück.</summary>
 Public Class NeuesTemplateDimension
-    Inherits System.Windows.Forms.Form
+    Inherits Festdialog
 
     Friend WithEvents LabelX As New Label With {.Location = New Point(10, 14), .Size = New Size(70, 18), .Text = "Spalten"}
     Friend WithEvents NumericX As New NumericUpDown With {.Location = New Point(85, 10), .Size = New Size(60, 22), .Minimum = 1, .Maximum = 20}
@@ -12,11 +12,6 @@ Public Class NeuesTemplateDimension
     Public Sub New()
         ClientSize = New Size(175, 110)
         Text = "Abmessung"
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        MaximizeBox = False
-        MinimizeBox = False
-        ShowInTaskbar = False
-        StartPosition = FormStartPosition.CenterParent
         AcceptButton = ButtonOK
         CancelButton = ButtonAbbrechen
         Controls.AddRange({LabelX, NumericX, LabelY, NumericY, ButtonOK, ButtonAbbrechen})

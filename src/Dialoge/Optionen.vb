@@ -1,6 +1,6 @@
 ''' <summary>Optionen des Programms; OK schreibt sie in die Optionsdatei und setzt sie in Init.</summary>
 Public Class Optionen
-    Inherits System.Windows.Forms.Form
+    Inherits Festdialog
 
     Friend WithEvents CheckBoxExpertenmodus As New CheckBox With {.Location = New Point(10, 10), .Size = New Size(300, 20), .Text = "Expertenmodus"}
     Friend WithEvents CheckBoxNoTooltip As New CheckBox With {.Location = New Point(10, 34), .Size = New Size(300, 20), .Text = "Keine Tooltips"}
@@ -17,11 +17,6 @@ Public Class Optionen
     Public Sub New()
         ClientSize = New Size(370, 238)
         Text = "Optionen"
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        MaximizeBox = False
-        MinimizeBox = False
-        ShowInTaskbar = False
-        StartPosition = FormStartPosition.CenterParent
         AcceptButton = ButtonOK
         CancelButton = ButtonAbbrechen
         ComboBoxStart.Items.AddRange({"Symbol-Editor", "Symboltabellen", "Freie/belegte Symbole", "Template", "Letzte Anzeige"})

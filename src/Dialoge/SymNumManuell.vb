@@ -1,6 +1,6 @@
 ''' <summary>Manuelle Symbolnummer des Feldes Symbolnummer (-1: keine).</summary>
 Public Class SymNumManuell
-    Inherits System.Windows.Forms.Form
+    Inherits Festdialog
 
     Friend WithEvents Label1 As New Label With {.Location = New Point(10, 14), .Size = New Size(120, 18), .Text = "Symbolnummer"}
     Friend WithEvents NumericNummer As New NumericUpDown With {.Location = New Point(135, 10), .Size = New Size(80, 22), .Minimum = -1, .Maximum = MaxSymbolNummer}
@@ -9,11 +9,6 @@ Public Class SymNumManuell
 
     Public Sub New()
         ClientSize = New Size(225, 82)
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        MaximizeBox = False
-        MinimizeBox = False
-        ShowInTaskbar = False
-        StartPosition = FormStartPosition.CenterParent
         AcceptButton = ButtonOK
         CancelButton = ButtonAbbrechen
         Controls.AddRange({Label1, NumericNummer, ButtonOK, ButtonAbbrechen})

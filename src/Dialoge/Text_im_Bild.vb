@@ -1,6 +1,6 @@
 ''' <summary>Text für das Bild TextBildNummer: Text, Schrift, Größe, Farbe, Stil, Lage und Winkel.</summary>
 Public Class Text_im_Bild
-    Inherits System.Windows.Forms.Form
+    Inherits Festdialog
 
     Friend WithEvents TextBoxText As New TextBox With {.Location = New Point(95, 10), .Size = New Size(230, 22)}
     Friend WithEvents ComboBoxSchrift As New ComboBox With {.Location = New Point(95, 38), .Size = New Size(230, 22), .DropDownStyle = ComboBoxStyle.DropDownList}
@@ -19,11 +19,6 @@ Public Class Text_im_Bild
 
     Public Sub New()
         ClientSize = New Size(335, 222)
-        FormBorderStyle = FormBorderStyle.FixedDialog
-        MaximizeBox = False
-        MinimizeBox = False
-        ShowInTaskbar = False
-        StartPosition = FormStartPosition.CenterParent
         AcceptButton = ButtonOK
         CancelButton = ButtonAbbrechen
         Dim y As Integer = 13
