@@ -276,6 +276,8 @@ Partial Public Class Hauptfenster
 
 
         Historie.ShowDialog()
+        ' Eine zurückgeschriebene Sicherung wird gezeigt, wie die Wahl der Tabelle sie liest.
+        If Historie.Zurückgeschrieben Then CB_Usertabellen_SelectedIndexChanged(CB_Usertabellen, EventArgs.Empty)
 
         ' Pruefe_Uebertrag runs after the history dialog closes, so any choice made there is
         ' checked before editing goes on.

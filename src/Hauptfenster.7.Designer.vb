@@ -2832,6 +2832,7 @@ Partial Class Hauptfenster
         Me.SplitContainer2.Panel2.Controls.Add(Me.DGV_Symbolgroup)
         Me.SplitContainer2.Location = New System.Drawing.Point(5, 5)
         Me.SplitContainer2.Name = "SplitContainer2"
+        Me.SplitContainer2.FixedPanel = System.Windows.Forms.FixedPanel.Panel1
         Me.SplitContainer2.Size = New System.Drawing.Size(560, 255)
         Me.SplitContainer2.TabIndex = 173
         '

@@ -12,6 +12,8 @@ Public Class Historie
     Friend WithEvents TextBoxInhalt As New TextBox With {.Location = New Point(350, 25), .Size = New Size(300, 250), .Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Vertical}
     Friend WithEvents ListBoxSicherungen As New ListBox With {.Location = New Point(10, 300), .Size = New Size(330, 120)}
     Friend WithEvents ButtonWiederherstellen As New Button With {.Text = "Sicherung zurückschreiben", .Location = New Point(350, 300), .Size = New Size(200, 28), .Enabled = False}
+    ''' <summary>Ob eine Sicherung zurückgeschrieben wurde: dann liest das Hauptfenster die Tabelle neu.</summary>
+    Friend Zurückgeschrieben As Boolean
     Friend WithEvents ButtonSchließen As New Button With {.Text = "Schließen", .Location = New Point(570, 392), .Size = New Size(80, 28), .DialogResult = DialogResult.Cancel}
 
     Public Sub New()
@@ -24,6 +26,7 @@ Public Class Historie
     End Sub
 
     Private Sub Historie_Load(sender As Object, e As EventArgs) Handles Me.Load
+        Zurückgeschrieben = False
         ListBoxVerlauf.Items.Clear()
         ListBoxSicherungen.Items.Clear()
         TextBoxInhalt.Text = ""
@@ -63,6 +66,7 @@ Public Class Historie
         For Each Datei As String In Directory.GetFiles(Path.Combine(Verlaufordner, Sicherung))
             If Path.GetFileName(Datei) <> "Tabelle.txt" Then File.Copy(Datei, Path.Combine(Ziel, Path.GetFileName(Datei)), True)
         Next
+        Zurückgeschrieben = True
         MessageBox.Show(Me, "Die Sicherung wurde zurückgeschrieben.", TE_Programname, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 End Class

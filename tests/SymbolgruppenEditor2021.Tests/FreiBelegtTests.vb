@@ -3,7 +3,7 @@ Imports Symbolgruppen_Editor2021
 
 Public Class FreiBelegtTests
 
-    Private Shared Function Nummern(ByVal Tabelle As DataGridView) As List(Of String)
+    Friend Shared Function Nummern(ByVal Tabelle As DataGridView) As List(Of String)
         Return Tabelle.Rows.Cast(Of DataGridViewRow).Select(Function(z) CStr(z.Cells(0).Value)).ToList
     End Function
 

@@ -41,9 +41,9 @@ Public Class ProgrammTests
         End Using
     End Sub
 
-    ''' <summary>Erst eine Template-Sicherung, dann ein Löschen: der Verlauf listet beide, die Sicherung vor dem Löschen bringt Symbol 390 zurück.</summary>
+    ''' <summary>Erst eine Template-Sicherung, dann ein Löschen: der Verlauf listet beide, die Sicherung vor dem Löschen bringt Symbol 390 zurück, auch in die Listen.</summary>
     <Fact>
-    Public Sub Verlauf_listet_Protokolle_und_schreibt_eine_Sicherung_zurück()
+    Public Sub Verlauf_listet_Protokolle_und_schreibt_eine_Sicherung_sichtbar_zurück()
         Using u As New Umgebung
             Dim f As Hauptfenster = FreiBelegtTests.Öffne(u)
             f.TS_Button_Template.PerformClick()
@@ -75,6 +75,9 @@ Public Class ProgrammTests
             Assert.Contains(Protokolle, Function(p) p.StartsWith("SGE_Tabelle_") And p.EndsWith(".VST"))
             Assert.Contains("Gleisbild|1|0390|Signal|0|0|2", File.ReadAllLines(DAT, Text.Encoding.Default))
             Assert.NotEqual(Standardfarbe.ToArgb, FreiBelegtTests.Blattpixel(u, 28, 390))
+            ' Das Programm zeigt die Tabelle sofort, wie sie nun auf der Platte steht.
+            Assert.Contains("0390", FreiBelegtTests.Nummern(f.DGV_belegteSymbole))
+            Assert.DoesNotContain("0390", FreiBelegtTests.Nummern(f.DGV_freieSymbole))
         End Using
     End Sub
 

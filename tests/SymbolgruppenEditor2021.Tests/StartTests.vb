@@ -33,6 +33,18 @@ Public Class StartTests
         End Using
     End Sub
 
+    ''' <summary>Der Start verbreitert SplitContainer2 auf die Breite der Rotationstafel: die gespeicherte Teilung bleibt dabei.</summary>
+    <Fact>
+    Public Sub Teilung_der_Gruppenliste_bleibt_über_Neustarts()
+        Using u As New Umgebung("<Eintrag Name=""SplitterGruppen"" Wert=""200"" />")
+            u.Starten()
+            For i As Integer = 1 To 3
+                u.Neustart()
+                Assert.Equal("200", Init.XMLRead(u.OptionsDatei, "Option", "SplitterGruppen", ""))
+            Next
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Ansichten_zeigen_ihr_Panel_und_sperren_ihren_Knopf()
         Using u As New Umgebung
