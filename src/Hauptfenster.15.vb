@@ -109,6 +109,8 @@ Partial Public Class Hauptfenster
     End Sub
 
     Private Sub DGV_Group_SelectionChanged(sender As Object, e As EventArgs) Handles DGV_Group.SelectionChanged
+        ' Mono meldet SelectionChanged auch, während Tab oder ein Pfeil die Zelle wechselt und keine Zeile aktuell ist.
+        If DGV_Group.CurrentRow Is Nothing Then Exit Sub
         RefreshButtonsGroup()
         FülleDGVSymbolgruppen()
         FülleDGVRotation(0)
@@ -231,6 +233,8 @@ Partial Public Class Hauptfenster
     End Sub
 
     Private Sub DGV_Symbolgroup_SelectionChanged(sender As Object, e As EventArgs) Handles DGV_Symbolgroup.SelectionChanged
+        ' Mono meldet SelectionChanged auch, während Tab oder ein Pfeil die Zelle wechselt und keine Zeile aktuell ist.
+        If DGV_Symbolgroup.CurrentRow Is Nothing Then Exit Sub
         RefreshButtonsSymbolgroup()
         FülleDGVRotation(0)
         FülleDGVSGzeichnen()

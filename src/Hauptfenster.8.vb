@@ -441,6 +441,11 @@ Partial Public Class Hauptfenster
 
     Private Sub Button_MirVertikal_Click(sender As Object, e As EventArgs) Handles Button_MirVertikal.Click
         '   SymbolbildV1_1, SymbolbildV1_2, SymbolbildV1_3, SymbolbildV1_4 drehen
+        ' libgdiplus spiegelt ein schon gezeichnetes Bild ohne Drehung nicht, eine Kopie davon schon.
+        PBoxOriginal1.Image = PBoxOriginal1.Image.Clone
+        PBoxOriginal2.Image = PBoxOriginal2.Image.Clone
+        PBoxOriginal3.Image = PBoxOriginal3.Image.Clone
+        PBoxOriginal4.Image = PBoxOriginal4.Image.Clone
         PBoxOriginal1.Image.RotateFlip(RotateFlipType.Rotate180FlipX)
         PBoxOriginal2.Image.RotateFlip(RotateFlipType.Rotate180FlipX)
         PBoxOriginal3.Image.RotateFlip(RotateFlipType.Rotate180FlipX)
@@ -457,6 +462,11 @@ Partial Public Class Hauptfenster
 
     Private Sub Button_MirHorrizontal_Click(sender As Object, e As EventArgs) Handles Button_MirHorrizontal.Click
         '   SymbolbildV1_1, SymbolbildV1_2, SymbolbildV1_3, SymbolbildV1_4 drehen
+        ' libgdiplus spiegelt ein schon gezeichnetes Bild ohne Drehung nicht, eine Kopie davon schon.
+        PBoxOriginal1.Image = PBoxOriginal1.Image.Clone
+        PBoxOriginal2.Image = PBoxOriginal2.Image.Clone
+        PBoxOriginal3.Image = PBoxOriginal3.Image.Clone
+        PBoxOriginal4.Image = PBoxOriginal4.Image.Clone
         PBoxOriginal1.Image.RotateFlip(RotateFlipType.RotateNoneFlipX)
         PBoxOriginal2.Image.RotateFlip(RotateFlipType.RotateNoneFlipX)
         PBoxOriginal3.Image.RotateFlip(RotateFlipType.RotateNoneFlipX)

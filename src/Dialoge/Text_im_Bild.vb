@@ -42,11 +42,12 @@ Public Class Text_im_Bild
             Case 3 : TextBoxText.Text = Text3 : Schrift = Textfontname3 : Größe = Textgröße3 : Farbe = Textfarbe3 : Fett = Textfett3 : Kursiv = Textkursiv3 : Unter = Textunterstrichen3 : Durch = Textdurchgestrichen3 : X = Textposition3_X : Y = Textposition3_Y : Winkel = Textwinkel3
             Case 4 : TextBoxText.Text = Text4 : Schrift = Textfontname4 : Größe = Textgröße4 : Farbe = Textfarbe4 : Fett = Textfett4 : Kursiv = Textkursiv4 : Unter = Textunterstrichen4 : Durch = Textdurchgestrichen4 : X = Textposition4_X : Y = Textposition4_Y : Winkel = Textwinkel4
         End Select
-        ' Eine gespeicherte Schrift, die es auf diesem Rechner nicht gibt, wird durch die erste vorhandene ersetzt.
+        ' Eine gespeicherte Schrift, die es auf diesem Rechner nicht gibt, wird durch die serifenlose des Systems ersetzt
+        ' (die erste Familie der Liste kann eine Symbolschrift sein).
         If My.Forms.Hauptfenster.SystemFontExists(Schrift) Then
             ComboBoxSchrift.SelectedIndex = ComboBoxSchrift.FindStringExact(Schrift)
         ElseIf ComboBoxSchrift.Items.Count > 0 Then
-            ComboBoxSchrift.SelectedIndex = 0
+            ComboBoxSchrift.SelectedIndex = Math.Max(0, ComboBoxSchrift.FindStringExact(FontFamily.GenericSansSerif.Name))
         End If
         NumericGröße.Value = Math.Max(NumericGröße.Minimum, Math.Min(NumericGröße.Maximum, Größe))
         ButtonFarbe.BackColor = Farbe

@@ -185,6 +185,33 @@ Public Class EditorTests
         End Using
     End Sub
 
+    ''' <summary>Ein Bild 56 x 56 mit rotem Viertel oben links: horizontal gespiegelt liegt es oben rechts, dann vertikal unten rechts.</summary>
+    <Fact>
+    Public Sub Spiegeln_spiegelt_das_Bild_und_seine_Vorschau()
+        Using u As New Umgebung
+            Dim f As Hauptfenster = u.Starten()
+            f.NumericUD_X.Value = 2
+            f.NumericUD_Y.Value = 2
+            Dim Datei As String = Path.Combine(u.Ordner, "viertel.png")
+            Using b As New Bitmap(56, 56), g As Graphics = Graphics.FromImage(b)
+                g.Clear(Init.Standardfarbe)
+                g.FillRectangle(Brushes.Red, 0, 0, 28, 28)
+                b.Save(Datei, Imaging.ImageFormat.Png)
+            End Using
+            Umgebung.BeantworteDateidialog(Datei)
+            f.ButtonMA1_Load.PerformClick()
+            Dim Rot = Function(x As Double, y As Double) CType(f.PBoxMA1_28.Image, Bitmap).GetPixel(CInt(f.PBoxMA1_28.Image.Width * x), CInt(f.PBoxMA1_28.Image.Height * y)).ToArgb = Color.Red.ToArgb
+            Assert.True(Rot(0.25, 0.25))
+            f.Button_MirHorrizontal.PerformClick()
+            Assert.False(Rot(0.25, 0.25))
+            Assert.True(Rot(0.75, 0.25))
+            Assert.Equal(Color.Red.ToArgb, CType(f.PBoxOriginal1.Image, Bitmap).GetPixel(42, 14).ToArgb)
+            f.Button_MirVertikal.PerformClick()
+            Assert.True(Rot(0.75, 0.75))
+            Assert.False(Rot(0.75, 0.25))
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Name_Kategorie_und_Notiz_zeigt_der_Infobereich()
         Using u As New Umgebung

@@ -92,6 +92,30 @@ Public Class TemplateTests
         End Using
     End Sub
 
+    ''' <summary>Nach dem Umbenennen einer Gruppe und einer Symbolgruppe gehen Tab und Pfeil rechts weiter, die Namen bleiben.</summary>
+    <Fact>
+    Public Sub Tasten_nach_dem_Umbenennen_in_den_Gruppentabellen()
+        Using u As New Umgebung
+            Dim f As Hauptfenster = u.Starten()
+            TabellenTests.WähleTabelle(f, "EU")
+            f.TS_Button_Template.PerformClick()
+            Umgebung.Beantworte(Of NeuesTemplateDimension)(Sub(d) d.ButtonOK.PerformClick())
+            f.ButtonNeuSG.PerformClick()
+            Dim Taste As Reflection.MethodInfo = GetType(DataGridView).GetMethod("ProcessDialogKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            For Each Tabelle As DataGridView In {f.DGV_Symbolgroup, f.DGV_Group}
+                Dim Spalte As Integer = If(Tabelle Is f.DGV_Group, 2, 1)
+                Tabelle.CurrentCell = Tabelle(Spalte, 0)
+                Tabelle.BeginEdit(True)
+                Tabelle.EditingControl.Text = "Bahnhof"
+                For Each k As Keys In {Keys.Tab, Keys.Right, Keys.Tab, Keys.Right}
+                    Taste.Invoke(Tabelle, {k})
+                Next
+                Assert.Equal("Bahnhof", Tabelle(Spalte, 0).Value)
+            Next
+            Assert.True(Init.ChangeTemplate)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Verschieben_Ausschneiden_und_Einfügen_stehen_in_der_gespeicherten_Datei()
         Using u As New Umgebung
