@@ -101,7 +101,25 @@ Partial Public Class Hauptfenster
         Dim gtexture1_12 As Graphics
         Dim g12neu_fertig As Graphics
 
-        Punktweite_wählen(Textgröße1)
+        ' Select Case takes the first matching case, so the shared bounds go to the lower range.
+        ' For example, 23 picks Punktweite22 and 29 picks Punktweite28. Above 50 no case matches,
+        ' and PunktweiteTemp keeps whatever it held before.
+        Select Case Textgröße1
+            Case Is < 21
+                PunktweiteTemp = Punktweite20
+            Case 21 To 23
+                PunktweiteTemp = Punktweite22
+            Case 23 To 25
+                PunktweiteTemp = Punktweite24
+            Case 25 To 27
+                PunktweiteTemp = Punktweite26
+            Case 27 To 29
+                PunktweiteTemp = Punktweite28
+            Case 29 To 37
+                PunktweiteTemp = Punktweite36
+            Case 37 To 50
+                PunktweiteTemp = Punktweite48
+        End Select
 
 
         ' Index 0 to 4 of PunktweiteTemp belongs to the 28, 24, 20, 16 and 12 previews in that

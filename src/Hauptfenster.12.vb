@@ -22,7 +22,25 @@ Partial Public Class Hauptfenster
             Font_Textgröße_Ursprung_MA2_12 As Font
 
         Dim Selbst_erzeugte_Textgröße As Single = Textgröße2
-        Punktweite_wählen(Textgröße2)
+        ' Picks the adjustment table for the requested size. The bands share their end values, and
+        ' the first matching branch wins. For example, 23 takes Punktweite22 and 25 takes
+        ' Punktweite24. Above 50 no branch matches, so PunktweiteTemp keeps whatever it held
+        ' before.
+        If Selbst_erzeugte_Textgröße < 21 Then
+            PunktweiteTemp = Punktweite20
+        ElseIf Selbst_erzeugte_Textgröße >= 21 AndAlso Selbst_erzeugte_Textgröße <= 23 Then
+            PunktweiteTemp = Punktweite22
+        ElseIf Selbst_erzeugte_Textgröße >= 23 AndAlso Selbst_erzeugte_Textgröße <= 25 Then
+            PunktweiteTemp = Punktweite24
+        ElseIf Selbst_erzeugte_Textgröße >= 25 AndAlso Selbst_erzeugte_Textgröße <= 27 Then
+            PunktweiteTemp = Punktweite26
+        ElseIf Selbst_erzeugte_Textgröße >= 27 AndAlso Selbst_erzeugte_Textgröße <= 29 Then
+            PunktweiteTemp = Punktweite28
+        ElseIf Selbst_erzeugte_Textgröße >= 29 AndAlso Selbst_erzeugte_Textgröße <= 37 Then
+            PunktweiteTemp = Punktweite36
+        ElseIf Selbst_erzeugte_Textgröße >= 37 AndAlso Selbst_erzeugte_Textgröße <= 50 Then
+            PunktweiteTemp = Punktweite48
+        End If
 
         ' Indexes 0 to 4 of the table match the 28, 24, 20, 16 and 12 previews. Each font size is
         ' Textgröße2 minus that entry, so every entry must stay below Textgröße2. The Font

@@ -20,7 +20,25 @@ Partial Public Class Hauptfenster
         If Init.Textdurchgestrichen4 Then Style = Style Or FontStyle.Strikeout
         If Init.Textkursiv4 Then Style = Style Or FontStyle.Italic
 
-        Init.Punktweite_wählen(Init.Textgröße4)
+        Select Case Init.Textgröße4
+            Case Is < 21
+                Init.PunktweiteTemp = Init.Punktweite20
+            Case 21 To 23
+                Init.PunktweiteTemp = Init.Punktweite22
+            ' Select Case takes the first matching branch, so boundary values fall to the lower
+            ' range: 23 uses Punktweite22, 25 uses Punktweite24, 29 uses Punktweite28 and 37 uses
+            ' Punktweite36.
+            Case 23 To 25
+                Init.PunktweiteTemp = Init.Punktweite24
+            Case 25 To 27
+                Init.PunktweiteTemp = Init.Punktweite26
+            Case 27 To 29
+                Init.PunktweiteTemp = Init.Punktweite28
+            Case 29 To 37
+                Init.PunktweiteTemp = Init.Punktweite36
+            Case 37 To 50
+                Init.PunktweiteTemp = Init.Punktweite48
+        End Select
 
         Dim MyFont4 As Font
         Dim MyFont3 As Font

@@ -162,7 +162,22 @@ Partial Public Class Hauptfenster
         If Textunterstrichen3 Then Textstil3 = Textstil3 Or FontStyle.Underline
         If Textdurchgestrichen3 Then Textstil3 = Textstil3 Or FontStyle.Strikeout
         If Textkursiv3 Then Textstil3 = Textstil3 Or FontStyle.Italic
-        Punktweite_wählen(Textgröße3)
+        Select Case Textgröße3
+            Case Is < 21
+                PunktweiteTemp = Punktweite20
+            Case 21 To 23
+                PunktweiteTemp = Punktweite22
+            Case 23 To 25
+                PunktweiteTemp = Punktweite24
+            Case 25 To 27
+                PunktweiteTemp = Punktweite26
+            Case 27 To 29
+                PunktweiteTemp = Punktweite28
+            Case 29 To 37
+                PunktweiteTemp = Punktweite36
+            Case 37 To 50
+                PunktweiteTemp = Punktweite48
+        End Select
         ' Wie bei Bild 2: der Text wird je Vorschau um die Textposition gedreht über das Bild gezeichnet.
         Dim Vorschau() As PictureBox = {PBoxMA3_28, PBoxMA3_24, PBoxMA3_20, PBoxMA3_16, PBoxMA3_12}
         Dim Größe() As Integer = {28, 24, 20, 16, 12}

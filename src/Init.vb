@@ -108,29 +108,6 @@ Public Module Init
     Public Punktweite36() As Integer = {0, 5, 10, 15, 21}
     Public Punktweite48() As Integer = {0, 7, 14, 21, 27}
     Public PunktweiteTemp() As Integer = Punktweite20
-
-    ''' <summary>
-    ''' Wählt die Verkleinerung für die Textgröße nach PunktweiteTemp. Der erste passende Fall gewinnt, gemeinsame
-    ''' Grenzen gehören zum unteren Bereich (23 nimmt Punktweite22, 29 Punktweite28); über 50 bleibt PunktweiteTemp.
-    ''' </summary>
-    Public Sub Punktweite_wählen(ByVal Textgröße As Integer)
-        Select Case Textgröße
-            Case Is < 21
-                PunktweiteTemp = Punktweite20
-            Case 21 To 23
-                PunktweiteTemp = Punktweite22
-            Case 23 To 25
-                PunktweiteTemp = Punktweite24
-            Case 25 To 27
-                PunktweiteTemp = Punktweite26
-            Case 27 To 29
-                PunktweiteTemp = Punktweite28
-            Case 29 To 37
-                PunktweiteTemp = Punktweite36
-            Case 37 To 50
-                PunktweiteTemp = Punktweite48
-        End Select
-    End Sub
 #End Region
 
     ''' <summary>Was die DAT-Datei einer Tabelle über jede Symbolnummer sagt.</summary>
