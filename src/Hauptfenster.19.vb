@@ -242,7 +242,7 @@ Partial Public Class Hauptfenster
 
 #Region "Symboldatei: neu, speichern, laden, Export und Import"
     Private Sub TS_Button_New_Click(sender As Object, e As EventArgs) Handles TS_Button_New.Click
-        If ChangeSymbol AndAlso MessageBox.Show(Me, MB_speichern1 & vbNewLine & MB_speichern2 & vbNewLine & MB_speichern3, TE_Programname, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2) = DialogResult.No Then Exit Sub
+        If ChangeSymbol AndAlso MessageBox.Show(Me, MB_speichern1 & vbNewLine & MB_speichern2 & vbNewLine & MB_speichern3 & vbNewLine & MB_speichern7, TE_Programname, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2) = DialogResult.No Then Exit Sub
         SymboleNeu()
     End Sub
 

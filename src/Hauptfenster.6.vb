@@ -222,6 +222,8 @@ Partial Public Class Hauptfenster
         SymClear = False
         SymResetFrei = False
         Button_ResetAuswahl.Enabled = False
+        ' Check_Clear shows the marks as they are after the reset, also in TBox_Abwahl.
+        Call Check_Clear()
     End Sub
 
 

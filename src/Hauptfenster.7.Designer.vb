@@ -2654,7 +2654,7 @@ Partial Class Hauptfenster
         '
         Me.Label6.Location = New System.Drawing.Point(0, 4)
         Me.Label6.Name = "Label6"
-        Me.Label6.Size = New System.Drawing.Size(90, 15)
+        Me.Label6.Size = New System.Drawing.Size(150, 15)
         Me.Label6.TabIndex = 155
         Me.Label6.Text = "Symbolnummern"
         '
@@ -3448,14 +3448,14 @@ Partial Class Hauptfenster
         Me.PanelBetaButtons.Controls.Add(Me.Button_Renumber)
         Me.PanelBetaButtons.Location = New System.Drawing.Point(525, 530)
         Me.PanelBetaButtons.Name = "PanelBetaButtons"
-        Me.PanelBetaButtons.Size = New System.Drawing.Size(100, 52)
+        Me.PanelBetaButtons.Size = New System.Drawing.Size(160, 52)
         Me.PanelBetaButtons.TabIndex = 219
         '
         'Button_Renumber
         '
         Me.Button_Renumber.Location = New System.Drawing.Point(0, 0)
         Me.Button_Renumber.Name = "Button_Renumber"
-        Me.Button_Renumber.Size = New System.Drawing.Size(100, 30)
+        Me.Button_Renumber.Size = New System.Drawing.Size(160, 30)
         Me.Button_Renumber.TabIndex = 220
         Me.Button_Renumber.Text = "Neu nummerieren"
         Me.Button_Renumber.UseVisualStyleBackColor = True

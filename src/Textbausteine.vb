@@ -19,6 +19,7 @@ Public Module Textbausteine
     Public Const MB_speichern4 As String = "Trotzdem zu den Symboltabellen wechseln?"
     Public Const MB_speichern5 As String = "Trotzdem die Anzeige wechseln?"
     Public Const MB_speichern6 As String = "Trotzdem zum Symbol-Editor wechseln?"
+    Public Const MB_speichern7 As String = "Trotzdem ein neues Symbol anlegen?"
     Public Const MB_Clear1 As String = "Die markierten Symbole werden gelöscht bzw. freigegeben."
     Public Const MB_Clear2 As String = "Die Tabelle wird vorher gesichert. Fortfahren?"
     Public Const MB_Clear6 As String = "Es sind keine Symbole zum Löschen oder Freigeben markiert."

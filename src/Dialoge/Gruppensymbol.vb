@@ -17,14 +17,20 @@ Public Class Gruppensymbol
     Private Sub Gruppensymbol_Load(sender As Object, e As EventArgs) Handles Me.Load
         Dim Bilder As ImageList = My.Forms.Hauptfenster.ImageListTreeGesamt
         ListViewSymbole.LargeImageList = Bilder
-        ListViewSymbole.Items.Clear()
+        ' Alle Einträge in einem Schritt: einzeln gezeichnet dauert die Liste der über 1.400 Symbole lange.
+        Dim Einträge As New List(Of ListViewItem)
         For Each Schluessel As String In Bilder.Images.Keys
-            Dim Eintrag As ListViewItem = ListViewSymbole.Items.Add(Schluessel, Schluessel, Schluessel)
-            If Schluessel = Gruppensymbolnummer.ToString Then
-                Eintrag.Selected = True
-                Eintrag.EnsureVisible()
-            End If
+            Einträge.Add(New ListViewItem(Schluessel, Schluessel) With {.Name = Schluessel})
         Next
+        ListViewSymbole.BeginUpdate()
+        ListViewSymbole.Items.Clear()
+        ListViewSymbole.Items.AddRange(Einträge.ToArray)
+        ListViewSymbole.EndUpdate()
+        Dim Gewählt As ListViewItem = ListViewSymbole.Items(Gruppensymbolnummer.ToString)
+        If Gewählt IsNot Nothing Then
+            Gewählt.Selected = True
+            Gewählt.EnsureVisible()
+        End If
     End Sub
 
     Private Sub ButtonOK_Click(sender As Object, e As EventArgs) Handles ButtonOK.Click

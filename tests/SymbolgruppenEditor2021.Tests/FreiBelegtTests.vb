@@ -97,6 +97,7 @@ Public Class FreiBelegtTests
             f.Button_ResetAuswahl.PerformClick()
             Assert.False(f.Button_ResetAuswahl.Enabled)
             Assert.False(CBool(f.DGV_freieSymbole(6, Zeile).Value))
+            Assert.Equal("", f.TBox_Abwahl.Text)
             ' Ohne Marken meldet Button_Clear nur, dass nichts gewählt ist, und sichert nichts.
             Umgebung.BeantworteMeldung(DialogResult.OK)
             f.Button_Clear.PerformClick()
