@@ -134,10 +134,10 @@ Public Class EditorTests
         End Using
     End Sub
 
-    ''' <summary>Ein Bild 56 x 28: links rot, rechts in der Hintergrundfarbe.</summary>
-    Private Shared Function HalbRot(ByVal u As Umgebung) As String
+    ''' <summary>Ein Bild 56 x Höhe: oben links ein rotes Feld 28 x 28, sonst in der Hintergrundfarbe.</summary>
+    Private Shared Function HalbRot(ByVal u As Umgebung, Optional ByVal Höhe As Integer = 28) As String
         Dim Datei As String = Path.Combine(u.Ordner, "halb.png")
-        Using b As New Bitmap(56, 28), g As Graphics = Graphics.FromImage(b)
+        Using b As New Bitmap(56, Höhe), g As Graphics = Graphics.FromImage(b)
             g.Clear(Init.Standardfarbe)
             g.FillRectangle(Brushes.Red, 0, 0, 28, 28)
             b.Save(Datei, Imaging.ImageFormat.Png)
@@ -192,13 +192,7 @@ Public Class EditorTests
             Dim f As Hauptfenster = u.Starten()
             f.NumericUD_X.Value = 2
             f.NumericUD_Y.Value = 2
-            Dim Datei As String = Path.Combine(u.Ordner, "viertel.png")
-            Using b As New Bitmap(56, 56), g As Graphics = Graphics.FromImage(b)
-                g.Clear(Init.Standardfarbe)
-                g.FillRectangle(Brushes.Red, 0, 0, 28, 28)
-                b.Save(Datei, Imaging.ImageFormat.Png)
-            End Using
-            Umgebung.BeantworteDateidialog(Datei)
+            Umgebung.BeantworteDateidialog(HalbRot(u, 56))
             f.ButtonMA1_Load.PerformClick()
             Dim Rot = Function(x As Double, y As Double) CType(f.PBoxMA1_28.Image, Bitmap).GetPixel(CInt(f.PBoxMA1_28.Image.Width * x), CInt(f.PBoxMA1_28.Image.Height * y)).ToArgb = Color.Red.ToArgb
             Assert.True(Rot(0.25, 0.25))
