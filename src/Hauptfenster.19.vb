@@ -278,9 +278,9 @@ Partial Public Class Hauptfenster
         Menuleiste_Refresh()
     End Sub
 
-    ''' <summary>Ordner, in dem jedes Symbol einen Ordner mit seinem Namen bekommt.</summary>
+    ''' <summary>Ordner, in dem jedes Symbol einen Ordner mit seinem Namen bekommt; er wird angelegt, falls er fehlt.</summary>
     Private Function Symbolordner() As String
-        Return Path.Combine(Path.GetDirectoryName(Options_Datei), "Symbole")
+        Return Directory.CreateDirectory(Path.Combine(Path.GetDirectoryName(Options_Datei), "Symbole")).FullName
     End Function
 
     ''' <summary>
@@ -452,7 +452,6 @@ Partial Public Class Hauptfenster
         OpenFileDialog1.Title = "Symbol öffnen"
         OpenFileDialog1.Filter = "Symbol|*.xml"
         OpenFileDialog1.FileName = ""
-        Directory.CreateDirectory(Symbolordner())
         OpenFileDialog1.InitialDirectory = If(LetzterVorlagenpfad <> "" AndAlso Directory.Exists(LetzterVorlagenpfad), LetzterVorlagenpfad, Symbolordner())
         If OpenFileDialog1.ShowDialog(Me) = DialogResult.OK Then SymboleLaden(OpenFileDialog1.FileName)
     End Sub
@@ -482,7 +481,6 @@ Partial Public Class Hauptfenster
         OpenFileDialog1.Title = "Symbol importieren"
         OpenFileDialog1.Filter = "ZIP|*.zip"
         OpenFileDialog1.FileName = ""
-        Directory.CreateDirectory(Symbolordner())
         OpenFileDialog1.InitialDirectory = Symbolordner()
         If OpenFileDialog1.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
         FolderBrowserDialog1.Description = "Ordner für das importierte Symbol"
