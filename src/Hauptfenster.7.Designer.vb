@@ -3749,11 +3749,17 @@ Partial Class Hauptfenster
 
     End Sub
 
-    ''' <summary>Die Bilder des Programms fehlen: leere Platzhalter in der Größe, in der der Code sie liest.</summary>
-    ''' <summary>Leeres Platzhalterbild; die leeren Vorlagen PB_Sy0 … PB_Sy8 tragen den Hintergrund der Symboltabellen.</summary>
+    ''' <summary>
+    ''' Die Bilder des Programms fehlen: leere Platzhalter in der Größe, in der der Code sie liest; die leeren Vorlagen
+    ''' PB_Sy0 … PB_Sy8 tragen den Hintergrund der Symboltabellen.
+    ''' </summary>
     Private Shared Function Platzhalter(ByVal Breite As Integer, ByVal Höhe As Integer, Optional ByVal Hintergrund As System.Drawing.Color = Nothing) As System.Drawing.Bitmap
         Dim Bild As New System.Drawing.Bitmap(Breite, Höhe)
-        If Not Hintergrund.IsEmpty Then System.Drawing.Graphics.FromImage(Bild).Clear(Hintergrund)
+        If Not Hintergrund.IsEmpty Then
+            Using g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(Bild)
+                g.Clear(Hintergrund)
+            End Using
+        End If
         Return Bild
     End Function
 
