@@ -284,8 +284,8 @@ Partial Public Class Hauptfenster
         PBoxMA1_16.Image = bitmap16_fertig
         PBoxMA1_12.Image = bitmap12_fertig
 
-        ' The finished bitmaps stay in use by the picture boxes, so only the Graphics objects are
-        ' released here.
+        ' The finished bitmaps stay in use by the picture boxes. The Graphics objects, the scratch
+        ' bitmaps, the fonts and the brush are released here.
         gmain1_28.Dispose()
         gtexture1_28.Dispose()
         g28neu_fertig.Dispose()
@@ -306,6 +306,10 @@ Partial Public Class Hauptfenster
         gtexture1_12.Dispose()
         g12neu_fertig.Dispose()
 
+        For Each Hilfsobjekt As IDisposable In {bitmap28, bitmap28neu, bitmap24, bitmap24neu, bitmap20, bitmap20neu, bitmap16, bitmap16neu, bitmap12, bitmap12neu,
+                font_StaticText5, font_StaticText5_1, font_StaticText5_2, font_StaticText5_3, font_StaticText5_4, sbrush_StaticText5}
+            Hilfsobjekt.Dispose()
+        Next
 
     End Sub
 

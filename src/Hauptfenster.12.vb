@@ -189,7 +189,8 @@ Partial Public Class Hauptfenster
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_12_fertig.DrawImage(TextBitmap_Font_12G_gedreht, New Rectangle(0, 0, PBoxMA2_12.Width, PBoxMA2_12.Height), New Rectangle(0, 0, PBoxMA2_12.Width, PBoxMA2_12.Height), GraphicsUnit.Pixel)
 
         ' The combined bitmaps stay in use by the boxes. For that reason they are not disposed
-        ' here, while their Graphics objects are.
+        ' here, while their Graphics objects, the staging and rotated bitmaps, the fonts and the
+        ' brush are.
         PBoxMA2_28.Image = TextBitmap_Font_28G_fertig
         PBoxMA2_24.Image = TextBitmap_Font_24G_fertig
         PBoxMA2_20.Image = TextBitmap_Font_20G_fertig
@@ -211,6 +212,12 @@ Partial Public Class Hauptfenster
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_12.Dispose()
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_12_drehen.Dispose()
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_12_fertig.Dispose()
+        For Each Hilfsobjekt As IDisposable In {TextBitmap_FontD2, TextBitmap_Font_28G_gedreht, TextBitmap_Font_24EM, TextBitmap_Font_24G_gedreht,
+                TextBitmap_Font_20G, TextBitmap_Font_20G_gedreht, TextBitmap_Font_MA2Screen_PBoxMA2_16, TextBitmap_Font_16G_gedreht,
+                TextBitmap_Font_MA2Screen_PBoxMA2_12, TextBitmap_Font_12G_gedreht, Font_Textgröße_Ursprung_D2, Font_Textgröße_Ursprung_At3EM,
+                Font_Textgröße_Ursprung_MA2_20, Font_Textgröße_Ursprung_MA2_16, Font_Textgröße_Ursprung_MA2_12, Textpinsel2}
+            Hilfsobjekt.Dispose()
+        Next
 
     End Sub
 

@@ -185,7 +185,8 @@ Partial Public Class Hauptfenster
         Gr1_I.DrawImage(bm1, New Rectangle(0, 0, PBoxMA4_16.Width, PBoxMA4_16.Height), New Rectangle(0, 0, PBoxMA4_16.Width, PBoxMA4_16.Height), GraphicsUnit.Pixel)
         Gr0_I.DrawImage(bm0, New Rectangle(0, 0, PBoxMA4_12.Width, PBoxMA4_12.Height), New Rectangle(0, 0, PBoxMA4_12.Width, PBoxMA4_12.Height), GraphicsUnit.Pixel)
 
-        ' The new bitmaps now belong to the picture boxes and must not be disposed here.
+        ' The new bitmaps now belong to the picture boxes and must not be disposed here; the text
+        ' canvases, the rotation bitmaps, the fonts and the brush are disposed at the end.
         PBoxMA4_28.Image = bm4_I
         PBoxMA4_24.Image = bm3_I
         PBoxMA4_20.Image = bm2_I
@@ -207,6 +208,10 @@ Partial Public Class Hauptfenster
         GrText0.Dispose()
         Gr0.Dispose()
         Gr0_I.Dispose()
+        For Each Hilfsobjekt As IDisposable In {bmText4, bm4, bmText3, bm3, bmText2, bm2, bmText1, bm1, bmText0, bm0,
+                MyFont4, MyFont3, MyFont2, MyFont1, MyFont0, MyBrush}
+            Hilfsobjekt.Dispose()
+        Next
     End Sub
 
     Private Sub Button_Load_Text1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Load_Text1.Click
@@ -286,7 +291,7 @@ Partial Public Class Hauptfenster
             GroupMaxID += 1
 
             ReDim Preserve Gruppen(UBound(Gruppen) + 1)
-            ReDim Preserve SortGroup(UBound(Gruppen) + 1)
+            ReDim Preserve SortGroup(UBound(Gruppen))
             ' Gruppen must not be resized inside this With block. The block binds to the element
             ' in the current array, so after a ReDim later writes would land in the discarded
             ' array.
@@ -315,7 +320,7 @@ Partial Public Class Hauptfenster
                     SgMaxID += 1
 
                     ReDim Preserve Symbolgruppen(UBound(Symbolgruppen) + 1)
-                    ReDim Preserve SortSG(UBound(Symbolgruppen) + 1)
+                    ReDim Preserve SortSG(UBound(Symbolgruppen))
                     With Symbolgruppen(UBound(Symbolgruppen))
                         ' SgMaxID and UBound(Symbolgruppen) grow in step across all groups, so the
                         ' initial SortSG entry equals its own index, just as in SortGroup.

@@ -215,7 +215,7 @@ Partial Public Class Hauptfenster
 
     Public Sub CreateXMLElement(ByRef Document As XmlDocument, ByRef Node As XmlElement, ByVal ElementName As String, ByVal Value As String)
         Dim Elem As XmlElement = Document.CreateElement(ElementName)
-        Elem.Value = Value
+        Elem.InnerText = Value
         Node.AppendChild(Elem)
     End Sub
 
@@ -357,6 +357,8 @@ Partial Public Class Hauptfenster
                         destGraphics19.DrawImage(SymQuellBmp, ZielRect19, QuellRect19b, GraphicsUnit.Pixel)
                         destGraphics16V2.DrawImage(SymQuellBmp, ZielRect16V2, QuellRect16bV2, GraphicsUnit.Pixel)
                 End Select
+                destGraphics19.Dispose()
+                destGraphics16V2.Dispose()
 
                 ImageListTreeGesamt.Images.Add(i.ToString, ZielBmp19)
                 ImageListTemplate.Images.Add(i.ToString, ZielBmp16V2)
@@ -628,7 +630,9 @@ Partial Public Class Hauptfenster
         xmlAusgabe = New XmlTextWriter(datei & "2", Encoding.UTF8)
         xmlAusgabe.Indentation = 4 'Tiefe des Einzugs (Bloggröße)
         xmlAusgabe.IndentChar = Chr(9)  'Einzugzeichen (spaces), hier Tabulator
+        xmlAusgabe.Formatting = Formatting.Indented
         xmlDocr.Save(xmlAusgabe)
+        xmlAusgabe.Close()
     End Sub
 
 

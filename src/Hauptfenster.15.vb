@@ -38,7 +38,7 @@ Partial Public Class Hauptfenster
     Private Sub ButtonNeuGruppe_Click(sender As Object, e As EventArgs) Handles ButtonNeuGruppe.Click
         GroupMaxID = GroupMaxID + 1
         ReDim Preserve Gruppen(UBound(Gruppen) + 1)
-        ReDim Preserve SortGroup(UBound(Gruppen) + 1)
+        ReDim Preserve SortGroup(UBound(Gruppen))
         XMLMaxID = XMLMaxID + 1
         With Gruppen(UBound(Gruppen))
             ' The new ID is appended at the end of the display order.
@@ -517,6 +517,7 @@ Partial Public Class Hauptfenster
                     Symbolgruppen(CutCopy).GroupID = x
                     ButtonEinfügenSG.Enabled = False
                     CutCopy = 0
+                    ChangeTemplate = True
                     FülleDGVSymbolgruppen()
                     FülleDGVRotation(0)
                     FülleDGVSGzeichnen()

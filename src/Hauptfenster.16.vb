@@ -21,7 +21,7 @@ Partial Public Class Hauptfenster
                 XMLMaxID += 1
 
                 ReDim Preserve Symbolgruppen(UBound(Symbolgruppen) + 1)
-                ReDim Preserve SortSG(UBound(Symbolgruppen) + 1)
+                ReDim Preserve SortSG(UBound(Symbolgruppen))
                 With Symbolgruppen(UBound(Symbolgruppen))
                     ' SortSG and the group share the same slot index.
                     SortSG(UBound(Symbolgruppen)) = SgMaxID
@@ -554,6 +554,7 @@ Partial Public Class Hauptfenster
 
         Panel_Verschub.Enabled = False
         If DGV_Rotation.Rows.Count < 1 Then
+            FlexRefresh = False
             Exit Sub
         End If
         Panel_Verschub.Enabled = True

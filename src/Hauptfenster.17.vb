@@ -513,7 +513,7 @@ Partial Public Class Hauptfenster
             'Bereite Gruppe
             GroupMaxID += 1
             ReDim Preserve Gruppen(UBound(Gruppen) + 1)
-            ReDim Preserve SortGroup(UBound(Gruppen) + 1)
+            ReDim Preserve SortGroup(UBound(Gruppen))
             ' Groups and symbol groups draw their XMLID from one shared counter, so the two kinds
             ' never receive the same position.
             XMLMaxID += 1
@@ -535,7 +535,7 @@ Partial Public Class Hauptfenster
         ' group take two consecutive XMLIDs.
         XMLMaxID += 1
         ReDim Preserve Symbolgruppen(UBound(Symbolgruppen) + 1)
-        ReDim Preserve SortSG(UBound(Symbolgruppen) + 1)
+        ReDim Preserve SortSG(UBound(Symbolgruppen))
         ' Variante is reset to a single slot 0 both inside this block and after the loop. Variants
         ' are addressed from 1, so the new symbol group has none, and any earlier variants are
         ' dropped.

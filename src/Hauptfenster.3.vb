@@ -495,7 +495,9 @@ Partial Public Class Hauptfenster
 
         End If
 
-        ChangeSymbol = True
+        ' Clearing the placeholder on focus, or showing it again, is no edit; LostFocus compares an
+        ' emptied box with the saved name.
+        If TextBoxSymbolname.Text <> "" And TextBoxSymbolname.Text <> TE_TextboxSymbolname Then ChangeSymbol = True
 
         Infobereich()
 
@@ -682,10 +684,10 @@ Partial Public Class Hauptfenster
                         Felder = Split(Zeilen(z), "|")
                         If Felder.Length > 4 Then
                             ' Only the fifth "|"-separated field counts as a symbol number, and
-                            ' only values below 1380 are recorded. For example, the line
+                            ' only numbers from 0 to 1379 are recorded. For example, the line
                             ' "a|b|c|d|17" marks symbol 17 in both arrays. Lines with fewer than
-                            ' five fields are skipped.
-                            If CInt(Felder(4)) < 1380 Then
+                            ' five fields, or with no such number in the fifth, are skipped.
+                            If IsNumeric(Felder(4)) AndAlso CInt(Felder(4)) >= 0 AndAlso CInt(Felder(4)) < 1380 Then
                                 SymboleImProjekt(CInt(Felder(4))) = True
                                 SymboleEinzelprojekt(CInt(Felder(4))) = True
                             End If
@@ -735,7 +737,7 @@ Partial Public Class Hauptfenster
         ' letzte geöffnete Symboltabelle (aus der Optionsdatei auslesen)
         Dim sLetzteTabelle As String = Init.XMLRead(Options_Datei, "Option", "letzte Tabelle", "")
 
-        ' Any exception ends the folder scan without a message. Tables accepted before that point
+        ' Any exception ends the folder scan with a message. Tables accepted before that point
         ' stay in the list and the combo box.
         Try
 
@@ -797,7 +799,7 @@ Partial Public Class Hauptfenster
             Next
 
         Catch ex As Exception
-
+            MessageBox.Show(Me, ex.Message, TE_Programname, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
 
         ' The placeholder item and the disabled Button1 appear only when WDPVersion is set and no

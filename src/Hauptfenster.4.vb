@@ -65,6 +65,7 @@ Partial Public Class Hauptfenster
             ReDim Preserve Init.Symbolpfad(nr)
             ReDim Preserve Init.Sprache(nr)
             ReDim Preserve Init.NameDAT_Datei(nr)
+            ReDim Preserve Init.Template_Datei(nr)
             ReDim Preserve Init.Sym12Bild_Datei(nr)
             ReDim Preserve Init.Sym16Bild_Datei(nr)
             ReDim Preserve Init.Sym20Bild_Datei(nr)

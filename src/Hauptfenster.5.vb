@@ -26,11 +26,11 @@ Partial Public Class Hauptfenster
         Dim Grafbild20 As Graphics = Graphics.FromImage(Sym20)
         Dim Grafbild24 As Graphics = Graphics.FromImage(Sym24)
         Dim Grafbild28 As Graphics = Graphics.FromImage(Sym28)
-        Grafbild12.DrawImage(PBox12.Image, 0, 0)
-        Grafbild16.DrawImage(PBox16.Image, 0, 0)
-        Grafbild20.DrawImage(PBox20.Image, 0, 0)
-        Grafbild24.DrawImage(PBox24.Image, 0, 0)
-        Grafbild28.DrawImage(PBox28.Image, 0, 0)
+        Grafbild12.DrawImage(PBox12.Image, 0, 0, PBox12.Image.Width, PBox12.Image.Height)
+        Grafbild16.DrawImage(PBox16.Image, 0, 0, PBox16.Image.Width, PBox16.Image.Height)
+        Grafbild20.DrawImage(PBox20.Image, 0, 0, PBox20.Image.Width, PBox20.Image.Height)
+        Grafbild24.DrawImage(PBox24.Image, 0, 0, PBox24.Image.Width, PBox24.Image.Height)
+        Grafbild28.DrawImage(PBox28.Image, 0, 0, PBox28.Image.Width, PBox28.Image.Height)
         'Neu: 28x28 Matte Fläche initialisieren:
         Dim Symbol28Maskiert As New Bitmap(28, 28)
         ' 28 is the largest tile size. Each fill uses the top-left s by s corner of this patch, so
@@ -42,23 +42,18 @@ Partial Public Class Hauptfenster
         Graf28Maskiert.Clear(MyColor)
 
         ' Image.FromFile keeps each sheet file locked until its image is disposed. These five
-        ' Dispose calls must run before the File.Delete calls below, or the deletes fail with an
-        ' IOException.
+        ' Dispose calls must run before the File.Delete calls after the loop, or the deletes fail
+        ' with an IOException. The boxes let go of the disposed images, so they never paint them.
         PBox12.Image.Dispose()
         PBox16.Image.Dispose()
         PBox20.Image.Dispose()
         PBox24.Image.Dispose()
         PBox28.Image.Dispose()
-        System.IO.File.Delete(Sym12Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
-        ProgBar()
-        System.IO.File.Delete(Sym16Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
-        ProgBar()
-        System.IO.File.Delete(Sym20Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
-        ProgBar()
-        System.IO.File.Delete(Sym24Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
-        ProgBar()
-        System.IO.File.Delete(Sym28Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
-        ProgBar()
+        PBox12.Image = Nothing
+        PBox16.Image = Nothing
+        PBox20.Image = Nothing
+        PBox24.Image = Nothing
+        PBox28.Image = Nothing
         Dim GrBild12 As New Bitmap(150, 570)
 
         Dim Zielrechteck12 As Rectangle = New Rectangle(0, 0, 12, 12)
@@ -258,6 +253,18 @@ Partial Public Class Hauptfenster
                 Grafbild28.DrawImage(Symbol28Maskiert, ZielBII28, 0, 0, 28, 28, GraphicsUnit.Pixel)
             End If
         Next
+        ' The old sheet files are deleted only once every row has been drawn, so a row that fails
+        ' leaves them as they were.
+        System.IO.File.Delete(Sym12Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
+        ProgBar()
+        System.IO.File.Delete(Sym16Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
+        ProgBar()
+        System.IO.File.Delete(Sym20Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
+        ProgBar()
+        System.IO.File.Delete(Sym24Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
+        ProgBar()
+        System.IO.File.Delete(Sym28Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
+        ProgBar()
         ' Saved only after every row has been drawn. The path arrays are switched below, so later
         ' loads read these PNG files.
         Sym12.Save(Sym12Bild_Datei_PNG(CB_Usertabellen.SelectedIndex + 1), ImageFormat.Png)
@@ -282,6 +289,9 @@ Partial Public Class Hauptfenster
         Grafbild24.Dispose()
         Grafbild28.Dispose()
         Graf28Maskiert.Dispose()
+        For Each Arbeitsbild As Bitmap In {Sym12, Sym16, Sym20, Sym24, Sym28, GrBild12, Symbol28Maskiert}
+            Arbeitsbild.Dispose()
+        Next
     End Sub
     '----------------------------------------------------
 

@@ -15,9 +15,9 @@ Partial Public Class Hauptfenster
            LetzteVorlage, TE_Programname, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button2) = DialogResult.No Then Exit Sub
         Me.Cursor = Cursors.WaitCursor
         SymboleNeu()
-        ' With UICancelOption.ThrowException, cancelling the recycle-bin dialog throws and leaves
-        ' the method at this point.
-        My.Computer.FileSystem.DeleteDirectory(VorlPfad, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin, FileIO.UICancelOption.ThrowException)
+        ' With UICancelOption.DoNothing, cancelling the recycle-bin or error dialog keeps the folder
+        ' and the method goes on to refresh the list and the cursor.
+        My.Computer.FileSystem.DeleteDirectory(VorlPfad, FileIO.UIOption.OnlyErrorDialogs, FileIO.RecycleOption.SendToRecycleBin, FileIO.UICancelOption.DoNothing)
         Refresh_LastFiles()
         Me.Cursor = Cursors.Default
     End Sub

@@ -38,27 +38,25 @@ Partial Public Class Hauptfenster
 		Dim g_g24 As Graphics = Graphics.FromImage(g24)
 		Dim g_g28 As Graphics = Graphics.FromImage(g28)
 
-		g_g12.DrawImage(PBox12.Image, 0, 0)
-		g_g16.DrawImage(PBox16.Image, 0, 0)
-		g_g20.DrawImage(PBox20.Image, 0, 0)
-		g_g24.DrawImage(PBox24.Image, 0, 0)
-		g_g28.DrawImage(PBox28.Image, 0, 0)
+		g_g12.DrawImage(PBox12.Image, 0, 0, PBox12.Image.Width, PBox12.Image.Height)
+		g_g16.DrawImage(PBox16.Image, 0, 0, PBox16.Image.Width, PBox16.Image.Height)
+		g_g20.DrawImage(PBox20.Image, 0, 0, PBox20.Image.Width, PBox20.Image.Height)
+		g_g24.DrawImage(PBox24.Image, 0, 0, PBox24.Image.Width, PBox24.Image.Height)
+		g_g28.DrawImage(PBox28.Image, 0, 0, PBox28.Image.Width, PBox28.Image.Height)
 		'
 		PBox12.Image.Dispose()
-		' Disposing the loaded images releases the file locks. The deletes on the following lines
-		' fail while any of the five images is still alive, so this order has to stay.
+		' Disposing the loaded images releases the file locks. The deletes after both grids fail
+		' while any of the five images is still alive, so this order has to stay. The boxes let go
+		' of the disposed images, so they never paint them.
 		PBox16.Image.Dispose()
 		PBox20.Image.Dispose()
 		PBox24.Image.Dispose()
 		PBox28.Image.Dispose()
-		'
-		IO.File.Delete(Init.Sym12Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
-		' From here until the Save calls at the end, the five sheets exist only in g12 to g28. The
-		' files are written again only after both grids have been processed.
-		IO.File.Delete(Init.Sym16Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
-		IO.File.Delete(Init.Sym20Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
-		IO.File.Delete(Init.Sym24Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
-		IO.File.Delete(Init.Sym28Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
+		PBox12.Image = Nothing
+		PBox16.Image = Nothing
+		PBox20.Image = Nothing
+		PBox24.Image = Nothing
+		PBox28.Image = Nothing
 		'
 		ProgBar2()
 		'
@@ -491,9 +489,10 @@ Partial Public Class Hauptfenster
 								Case "_fre"
 									SymArt = "(libre) - 18 aspects"
 							End Select
-						' State 4 leaves SymArt empty. Its cells are still painted below,
-						' including the side copies.
+						' State 4 leaves SymArt empty. Its cells, side copies included, are
+						' those of state 5, so it is painted from the same template.
 						Case 4
+							PBoxSymbol.Image = PB_Sy5.BackgroundImage
 					End Select
 					'
 					Init.SymbolnummerClearWrite(NameDAT, Nachtrag, "-13", CStr(SymAnzahl), SymArt, "1", 0)
@@ -1120,8 +1119,9 @@ Partial Public Class Hauptfenster
 								Case "_fre"
 									SymArt = "(libre) - 18 aspects"
 							End Select
-						' State 4 leaves SymArt empty here as well.
+						' State 4 leaves SymArt empty here as well, and paints like state 5.
 						Case 4
+							PBoxSymbol.Image = PB_Sy5.BackgroundImage
 					End Select
 					'
 					Init.SymbolnummerClearWrite(NameDAT, Nachtrag, "-13", CStr(SymAnzahl), SymArt, "1", 0)
@@ -1514,6 +1514,14 @@ Partial Public Class Hauptfenster
 		'
 		ProgBar2()
 		'
+		IO.File.Delete(Init.Sym12Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
+		' From here until the Save calls below, the five sheets exist only in g12 to g28. The files
+		' are deleted only after both grids have been processed, so a row that fails leaves them.
+		IO.File.Delete(Init.Sym16Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
+		IO.File.Delete(Init.Sym20Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
+		IO.File.Delete(Init.Sym24Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
+		IO.File.Delete(Init.Sym28Bild_Datei(CB_Usertabellen.SelectedIndex + 1))
+		'
 		g12.Save(Init.Sym12Bild_Datei_PNG(CB_Usertabellen.SelectedIndex + 1), ImageFormat.Png)
 		' The sheets are saved only once, after both loops. All ticked symbols of both grids
 		' therefore reach disk in one write per size, always as PNG, whatever format the deleted
@@ -1539,6 +1547,9 @@ Partial Public Class Hauptfenster
 		g_g20.Dispose()
 		g_g24.Dispose()
 		g_g28.Dispose()
+		For Each Blatt As Bitmap In {g12, g16, g20, g24, g28, b_g}
+			Blatt.Dispose()
+		Next
 
 		' Runs after every record write and release for this table, so it sees the file in its
 		' final state.

@@ -86,6 +86,7 @@ Partial Public Class Hauptfenster
             PBoxMA1_20.Image = AutoSizeImage(oBitmap, PBoxMA1_20.ClientRectangle.Width, PBoxMA1_20.ClientRectangle.Height)
             PBoxMA1_16.Image = AutoSizeImage(oBitmap, PBoxMA1_16.ClientRectangle.Width, PBoxMA1_16.ClientRectangle.Height)
             PBoxMA1_12.Image = AutoSizeImage(oBitmap, PBoxMA1_12.ClientRectangle.Width, PBoxMA1_12.ClientRectangle.Height)
+            oBitmap.Dispose()
 
             Text1_zu_Bild1()
         End If
@@ -98,6 +99,7 @@ Partial Public Class Hauptfenster
             PBoxMA2_20.Image = AutoSizeImage(oBitmap, PBoxMA2_20.ClientRectangle.Width, PBoxMA2_20.ClientRectangle.Height)
             PBoxMA2_16.Image = AutoSizeImage(oBitmap, PBoxMA2_16.ClientRectangle.Width, PBoxMA2_16.ClientRectangle.Height)
             PBoxMA2_12.Image = AutoSizeImage(oBitmap, PBoxMA2_12.ClientRectangle.Width, PBoxMA2_12.ClientRectangle.Height)
+            oBitmap.Dispose()
 
             Text2_zu_Bild2()
         End If
@@ -110,6 +112,7 @@ Partial Public Class Hauptfenster
             PBoxMA3_20.Image = AutoSizeImage(oBitmap, PBoxMA3_20.ClientRectangle.Width, PBoxMA3_20.ClientRectangle.Height)
             PBoxMA3_16.Image = AutoSizeImage(oBitmap, PBoxMA3_16.ClientRectangle.Width, PBoxMA3_16.ClientRectangle.Height)
             PBoxMA3_12.Image = AutoSizeImage(oBitmap, PBoxMA3_12.ClientRectangle.Width, PBoxMA3_12.ClientRectangle.Height)
+            oBitmap.Dispose()
 
             Text3_zu_Bild3()
         End If
@@ -122,6 +125,7 @@ Partial Public Class Hauptfenster
             PBoxMA4_20.Image = AutoSizeImage(oBitmap, PBoxMA4_20.ClientRectangle.Width, PBoxMA4_20.ClientRectangle.Height)
             PBoxMA4_16.Image = AutoSizeImage(oBitmap, PBoxMA4_16.ClientRectangle.Width, PBoxMA4_16.ClientRectangle.Height)
             PBoxMA4_12.Image = AutoSizeImage(oBitmap, PBoxMA4_12.ClientRectangle.Width, PBoxMA4_12.ClientRectangle.Height)
+            oBitmap.Dispose()
 
             Text4_zu_Bild4()
         End If
@@ -410,10 +414,10 @@ Partial Public Class Hauptfenster
 
     Private Sub Button_RotLinks_Click(sender As Object, e As EventArgs) Handles Button_RotLinks.Click
         '   SymbolbildV1_1, SymbolbildV1_2, SymbolbildV1_3, SymbolbildV1_4 drehen
-        PBoxOriginal1.Image.RotateFlip(RotateFlipType.Rotate270FlipNone)
-        PBoxOriginal2.Image.RotateFlip(RotateFlipType.Rotate270FlipNone)
-        PBoxOriginal3.Image.RotateFlip(RotateFlipType.Rotate270FlipNone)
-        PBoxOriginal4.Image.RotateFlip(RotateFlipType.Rotate270FlipNone)
+        PBoxOriginal1.Image?.RotateFlip(RotateFlipType.Rotate270FlipNone)
+        PBoxOriginal2.Image?.RotateFlip(RotateFlipType.Rotate270FlipNone)
+        PBoxOriginal3.Image?.RotateFlip(RotateFlipType.Rotate270FlipNone)
+        PBoxOriginal4.Image?.RotateFlip(RotateFlipType.Rotate270FlipNone)
 
         Rotate_Mirror(1)
         Bild_Symbol()
@@ -421,14 +425,15 @@ Partial Public Class Hauptfenster
 
         Init.ChangeSymbol = True
         Infobereich()
+        Menuleiste_Refresh()
     End Sub
 
     Private Sub Button_RotRechts_Click(sender As Object, e As EventArgs) Handles Button_RotRechts.Click
         '   SymbolbildV1_1, SymbolbildV1_2, SymbolbildV1_3, SymbolbildV1_4 drehen
-        PBoxOriginal1.Image.RotateFlip(RotateFlipType.Rotate90FlipNone)
-        PBoxOriginal2.Image.RotateFlip(RotateFlipType.Rotate90FlipNone)
-        PBoxOriginal3.Image.RotateFlip(RotateFlipType.Rotate90FlipNone)
-        PBoxOriginal4.Image.RotateFlip(RotateFlipType.Rotate90FlipNone)
+        PBoxOriginal1.Image?.RotateFlip(RotateFlipType.Rotate90FlipNone)
+        PBoxOriginal2.Image?.RotateFlip(RotateFlipType.Rotate90FlipNone)
+        PBoxOriginal3.Image?.RotateFlip(RotateFlipType.Rotate90FlipNone)
+        PBoxOriginal4.Image?.RotateFlip(RotateFlipType.Rotate90FlipNone)
 
         Rotate_Mirror(2)
         Bild_Symbol()
@@ -442,14 +447,14 @@ Partial Public Class Hauptfenster
     Private Sub Button_MirVertikal_Click(sender As Object, e As EventArgs) Handles Button_MirVertikal.Click
         '   SymbolbildV1_1, SymbolbildV1_2, SymbolbildV1_3, SymbolbildV1_4 drehen
         ' libgdiplus spiegelt ein schon gezeichnetes Bild ohne Drehung nicht, eine Kopie davon schon.
-        PBoxOriginal1.Image = PBoxOriginal1.Image.Clone
-        PBoxOriginal2.Image = PBoxOriginal2.Image.Clone
-        PBoxOriginal3.Image = PBoxOriginal3.Image.Clone
-        PBoxOriginal4.Image = PBoxOriginal4.Image.Clone
-        PBoxOriginal1.Image.RotateFlip(RotateFlipType.Rotate180FlipX)
-        PBoxOriginal2.Image.RotateFlip(RotateFlipType.Rotate180FlipX)
-        PBoxOriginal3.Image.RotateFlip(RotateFlipType.Rotate180FlipX)
-        PBoxOriginal4.Image.RotateFlip(RotateFlipType.Rotate180FlipX)
+        PBoxOriginal1.Image = PBoxOriginal1.Image?.Clone
+        PBoxOriginal2.Image = PBoxOriginal2.Image?.Clone
+        PBoxOriginal3.Image = PBoxOriginal3.Image?.Clone
+        PBoxOriginal4.Image = PBoxOriginal4.Image?.Clone
+        PBoxOriginal1.Image?.RotateFlip(RotateFlipType.Rotate180FlipX)
+        PBoxOriginal2.Image?.RotateFlip(RotateFlipType.Rotate180FlipX)
+        PBoxOriginal3.Image?.RotateFlip(RotateFlipType.Rotate180FlipX)
+        PBoxOriginal4.Image?.RotateFlip(RotateFlipType.Rotate180FlipX)
 
         Rotate_Mirror(3)
         Bild_Symbol()
@@ -463,14 +468,14 @@ Partial Public Class Hauptfenster
     Private Sub Button_MirHorrizontal_Click(sender As Object, e As EventArgs) Handles Button_MirHorrizontal.Click
         '   SymbolbildV1_1, SymbolbildV1_2, SymbolbildV1_3, SymbolbildV1_4 drehen
         ' libgdiplus spiegelt ein schon gezeichnetes Bild ohne Drehung nicht, eine Kopie davon schon.
-        PBoxOriginal1.Image = PBoxOriginal1.Image.Clone
-        PBoxOriginal2.Image = PBoxOriginal2.Image.Clone
-        PBoxOriginal3.Image = PBoxOriginal3.Image.Clone
-        PBoxOriginal4.Image = PBoxOriginal4.Image.Clone
-        PBoxOriginal1.Image.RotateFlip(RotateFlipType.RotateNoneFlipX)
-        PBoxOriginal2.Image.RotateFlip(RotateFlipType.RotateNoneFlipX)
-        PBoxOriginal3.Image.RotateFlip(RotateFlipType.RotateNoneFlipX)
-        PBoxOriginal4.Image.RotateFlip(RotateFlipType.RotateNoneFlipX)
+        PBoxOriginal1.Image = PBoxOriginal1.Image?.Clone
+        PBoxOriginal2.Image = PBoxOriginal2.Image?.Clone
+        PBoxOriginal3.Image = PBoxOriginal3.Image?.Clone
+        PBoxOriginal4.Image = PBoxOriginal4.Image?.Clone
+        PBoxOriginal1.Image?.RotateFlip(RotateFlipType.RotateNoneFlipX)
+        PBoxOriginal2.Image?.RotateFlip(RotateFlipType.RotateNoneFlipX)
+        PBoxOriginal3.Image?.RotateFlip(RotateFlipType.RotateNoneFlipX)
+        PBoxOriginal4.Image?.RotateFlip(RotateFlipType.RotateNoneFlipX)
 
         Rotate_Mirror(4)
         Bild_Symbol()

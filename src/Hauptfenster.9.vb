@@ -204,6 +204,10 @@ Partial Public Class Hauptfenster
                     graph12_4.DrawLine(GitterFarbe, i, 0, i, bmap12_4.Height)
                 Next
             Next
+            For Each Zeichenfläche As Graphics In {graph28, graph24, graph20, graph16, graph12, graph28_2, graph24_2, graph20_2, graph16_2, graph12_2,
+                    graph28_3, graph24_3, graph20_3, graph16_3, graph12_3, graph28_4, graph24_4, graph20_4, graph16_4, graph12_4}
+                Zeichenfläche.Dispose()
+            Next
 
             PBoxMA1_28.Image = CType(bmap28, Bitmap)
             PBoxMA1_24.Image = CType(bmap24, Bitmap)
@@ -405,6 +409,7 @@ Partial Public Class Hauptfenster
         If result = DialogResult.Yes Then
             Dim bmap As New Bitmap(28 * 8, 28 * 8)
             Dim graph As Graphics = Graphics.FromImage(bmap)
+            graph.Dispose()
             Select Case nr
                 Case 1
                     ' A cleared slot gets a blank 224 by 224 bitmap instead of Nothing. The "Image
@@ -457,6 +462,8 @@ Partial Public Class Hauptfenster
                 graph.DrawLine(myPen, i, 0, i, bmap.Height)
             Next
         Next
+        graph.Dispose()
+        myPen.Dispose()
 
         PBoxSymbolart.Image = CType(bmap, Bitmap)
     End Sub
@@ -686,9 +693,9 @@ Partial Public Class Hauptfenster
     End Sub
 
     Private Sub Leeres_Symbol(ByVal x As Integer, ByRef y As Integer, ByVal st As Integer, Optional ByVal leer As Boolean = False)
-        Dim bmap28 As New Bitmap(24 * 8 + 1, 24 * 8 + 1)
+        Dim bmap28 As Bitmap
         ' This draws onto the bitmap already shown in PBoxSymbolart, which must be a Bitmap, as
-        ' Gitter_Leer sets up. The new bitmap created above is replaced at once.
+        ' Gitter_Leer sets up.
         bmap28 = CType(PBoxSymbolart.Image, Bitmap)
         Dim graph28 As Graphics = Graphics.FromImage(bmap28)
 
@@ -697,6 +704,7 @@ Partial Public Class Hauptfenster
         If leer = False Then graph28.DrawImage(ImageListSymbolTyp.Images(st), New Rectangle(x * 24 + 1, y * 24 + 1, 23, 23), New Rectangle(0, 0, 23, 23), GraphicsUnit.Pixel)
 
         If leer = True Then graph28.FillRectangle(colBrush_leer, x * 24 + 1, y * 24 + 1, 23, 23)
+        graph28.Dispose()
 
         PBoxSymbolart.Image = CType(bmap28, Bitmap)
     End Sub
@@ -733,6 +741,7 @@ Partial Public Class Hauptfenster
 
         ' The array has to stay pinned while bmp2 draws into it. Freeing is only allowed after
         ' drawing has finished.
+        bmp2.Dispose()
         ColorsHandle.Free()
         Return ulNumDifferentColors
     End Function

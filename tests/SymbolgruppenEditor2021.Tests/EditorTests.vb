@@ -39,6 +39,9 @@ Public Class EditorTests
             Assert.Equal(Textbausteine.EF_Hinweis, Meldung)
             Assert.True(Init.Einfügen_Ok)
             Assert.True(Init.ChangeSymbol)
+            ' Unter Mono bleibt Bild 2 danach leer: Drehen und Spiegeln lassen ein leeres Bild aus.
+            f.Button_RotLinks.PerformClick()
+            f.Button_MirVertikal.PerformClick()
             f.TabControlSymbole.SelectedTab = f.TabPageMA3
             Umgebung.Beantworte(Of Einfügen)(Sub(d) d.ButtonAbbrechen.PerformClick())
             f.Button3_einfügen.PerformClick()

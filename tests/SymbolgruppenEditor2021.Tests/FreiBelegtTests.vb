@@ -26,16 +26,21 @@ Public Class FreiBelegtTests
         End Using
     End Function
 
+    ''' <summary>366 bekommt den Zustand 4, der wie Zustand 5 gezeichnet wird.</summary>
     <Fact>
     Public Sub Löschen_leert_das_Symbol_in_allen_Blättern_und_gibt_es_frei()
         Using u As New Umgebung
+            Dim USDAT As String = Path.Combine(u.WDP, "Symbole", "US", "US_DATA.DAT")
+            File.WriteAllText(USDAT, File.ReadAllText(USDAT, Text.Encoding.Default).Replace("|0366|Prellbock|0|0|0", "|0366|Prellbock|0|0|4"), Text.Encoding.Default)
             Dim f As Hauptfenster = Öffne(u)
             Dim Größen() As Integer = {12, 16, 20, 24, 28}
             Assert.All(Größen, Sub(g) Assert.NotEqual(Standardfarbe.ToArgb, Blattpixel(u, g, 390)))
+            Markiere(f.DGV_belegteSymbole, "0366", 4)
             Markiere(f.DGV_belegteSymbole, "0390", 4)
             Umgebung.BeantworteMeldung(DialogResult.Yes)
             f.Button_Clear.PerformClick()
             Assert.All(Größen, Sub(g) Assert.Equal(Standardfarbe.ToArgb, Blattpixel(u, g, 390)))
+            Assert.All(Größen, Sub(g) Assert.Equal(Standardfarbe.ToArgb, Blattpixel(u, g, 366)))
             Assert.Contains("0390", Nummern(f.DGV_freieSymbole))
             Assert.DoesNotContain("0390", Nummern(f.DGV_belegteSymbole))
             Dim DAT() As String = File.ReadAllLines(Path.Combine(u.WDP, "Symbole", "US", "US_DATA.DAT"), Text.Encoding.Default)

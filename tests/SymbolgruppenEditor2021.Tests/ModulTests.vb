@@ -16,6 +16,22 @@ Public Class ModulTests
         Directory.Delete(Path.GetDirectoryName(Datei), True)
     End Sub
 
+    ''' <summary>SetWidth bricht vor dem Wort um, das die Zeile zu breit macht; ein Wort allein bleibt ganz.</summary>
+    <Fact>
+    Public Sub Zeilenumbruch_und_XML_Element_des_Hauptfensters()
+        Using u As New Umgebung
+            Dim f As Hauptfenster = u.Starten()
+            Using Schrift As New Font(FontFamily.GenericSansSerif, 10), g As Graphics = f.CreateGraphics()
+                Dim Breite As Integer = CInt(g.MeasureString("ab L", Schrift).Width) + 2
+                Assert.Equal(String.Join(Environment.NewLine, "ab ", "Langeswort ", "x y z"), f.SetWidth("ab Langeswort x y z", Schrift, Breite))
+            End Using
+            Dim Dokument As New Xml.XmlDocument
+            Dim Wurzel As Xml.XmlElement = Dokument.CreateElement("Daten")
+            f.CreateXMLElement(Dokument, Wurzel, "Name", "Weiche")
+            Assert.Equal("<Daten><Name>Weiche</Name></Daten>", Wurzel.OuterXml)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Backslash_hängt_den_Trenner_an_und_nimmt_ihn_weg()
         Dim t As Char = Path.DirectorySeparatorChar

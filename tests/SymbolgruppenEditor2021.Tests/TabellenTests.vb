@@ -27,10 +27,14 @@ Public Class TabellenTests
         End Using
     End Sub
 
-    ''' <summary>Anlage1 nutzt 364, 365 (zweimal), 370 und 1400: drei verschiedene, 1400 liegt über 1380.</summary>
+    ''' <summary>
+    ''' Anlage1 nutzt 364, 365 (zweimal), 370 und 1400: drei verschiedene, 1400 liegt über 1380; Zeilen ohne Nummer
+    ''' im fünften Feld (leer, Text, negativ) zählen nicht.
+    ''' </summary>
     <Fact>
     Public Sub Tabelle_wählen_zeigt_Projekte_und_freie_Symbole()
         Using u As New Umgebung
+            File.AppendAllText(Path.Combine(u.WDP, "Projekte", "Anlage1", "GPLAN.DAT"), "7|1|1|0|" & vbCrLf & "8|1|1|0|Text" & vbCrLf & "9|1|1|0|-1" & vbCrLf)
             Dim f As Hauptfenster = u.Starten()
             f.TS_Button_Tabelle.PerformClick()
             WähleTabelle(f, "US")
@@ -107,6 +111,8 @@ Public Class TabellenTests
             Assert.Equal({367, 381, 368, 369, 371, 372}, Nummern)
             Umgebung.BeantworteMeldung(DialogResult.Yes)
             f.ButtonÜbertrag.PerformClick()
+            ' Die verborgenen Blattbilder halten kein entsorgtes Bild, das beim Zeichnen scheitert.
+            f.PBox12.DrawToBitmap(New Bitmap(30, 30), New Rectangle(0, 0, 30, 30))
             ' Feld 1 (Nummer 367) trägt die rechte Hälfte des mittig gesetzten Bildes, Feld 2 (381) ist ganz rot.
             Dim m As Symbol.SymbolMatrix = Symbol.Matrix(367), m2 As Symbol.SymbolMatrix = Symbol.Matrix(381)
             Using Blatt As New Bitmap(Path.Combine(u.WDP, "Symbole", "US", "US28_v11.PNG"))
@@ -129,6 +135,13 @@ Public Class TabellenTests
             f.TS_Button_Tabelle.PerformClick()
             WähleTabelle(f, "US")
             Assert.True(f.ButtonÜbertrag.Enabled)
+            ' Fehlt eine Vorlage, bricht der Übertrag ab, und die Blätter der Tabelle bleiben.
+            File.Delete(Path.Combine(Init.LetzterVorlagenpfad, CStr(f.DGV_Übertrag.Rows(0).Cells(5).Value)))
+            Umgebung.BeantworteMeldung(DialogResult.Yes)
+            Assert.Throws(Of FileNotFoundException)(Sub() f.ButtonÜbertrag.PerformClick())
+            For Each Größe As Integer In {12, 16, 20, 24, 28}
+                Assert.True(File.Exists(Path.Combine(u.WDP, "Symbole", "US", "US" & Größe & "_v11.PNG")))
+            Next
             f.TS_Button_BzS.PerformClick()
             Umgebung.Klicke(f.PBoxSymbolart, MouseButtons.Right, 54, 5)
             f.ContextMenuStrip1.Close()
