@@ -41,7 +41,7 @@ Public Class ModulTests
         Assert.Equal("a", Init.Backslash("a", False))
     End Sub
 
-    ''' <summary>Zellen, die eine Nummer höchstens belegt: Ebenen 0 … 4 und die Seitenkopien (Ebenen 0 … 3) wie 5.vb und 7.vb.</summary>
+    ''' <summary>Zellen, die eine Nummer höchstens belegt: Ebenen 0 … 4 und die Seitenkopien (Ebenen 0 … 3) wie Uebertragen und Symbole_löschen.</summary>
     <Fact>
     Public Sub Keine_zwei_Symbolnummern_teilen_eine_Zelle()
         Symbol.SetSymbolMatrix()

@@ -7,7 +7,7 @@ Partial Public Class Hauptfenster
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' Zustand der Tabellenplätze (DAT-Datei, 7.vb) für jede Symbolart des Editors 0 … 8:
+    ''' Zustand der Tabellenplätze (DAT-Datei, Symbole_löschen) für jede Symbolart des Editors 0 … 8:
     ''' einfach, Rückmelder, MA 2, MA 3, Weiche, Dreiwegeweiche, Taster, MA 4, Rückmelder 2.
     ''' </summary>
     Private ReadOnly ZustandDerSymbolart() As Integer = {0, 1, 2, 3, 5, 100, 6, 7, 101}
