@@ -209,29 +209,29 @@ Partial Public Class Hauptfenster
                 Zeichenfläche.Dispose()
             Next
 
-            PBoxMA1_28.Image = CType(bmap28, Bitmap)
-            PBoxMA1_24.Image = CType(bmap24, Bitmap)
-            PBoxMA1_20.Image = CType(bmap20, Bitmap)
-            PBoxMA1_16.Image = CType(bmap16, Bitmap)
-            PBoxMA1_12.Image = CType(bmap12, Bitmap)
+            PBoxMA1_28.Image = bmap28
+            PBoxMA1_24.Image = bmap24
+            PBoxMA1_20.Image = bmap20
+            PBoxMA1_16.Image = bmap16
+            PBoxMA1_12.Image = bmap12
 
-            PBoxMA2_28.Image = CType(bmap28_2, Bitmap)
-            PBoxMA2_24.Image = CType(bmap24_2, Bitmap)
-            PBoxMA2_20.Image = CType(bmap20_2, Bitmap)
-            PBoxMA2_16.Image = CType(bmap16_2, Bitmap)
-            PBoxMA2_12.Image = CType(bmap12_2, Bitmap)
+            PBoxMA2_28.Image = bmap28_2
+            PBoxMA2_24.Image = bmap24_2
+            PBoxMA2_20.Image = bmap20_2
+            PBoxMA2_16.Image = bmap16_2
+            PBoxMA2_12.Image = bmap12_2
 
-            PBoxMA3_28.Image = CType(bmap28_3, Bitmap)
-            PBoxMA3_24.Image = CType(bmap24_3, Bitmap)
-            PBoxMA3_20.Image = CType(bmap20_3, Bitmap)
-            PBoxMA3_16.Image = CType(bmap16_3, Bitmap)
-            PBoxMA3_12.Image = CType(bmap12_3, Bitmap)
+            PBoxMA3_28.Image = bmap28_3
+            PBoxMA3_24.Image = bmap24_3
+            PBoxMA3_20.Image = bmap20_3
+            PBoxMA3_16.Image = bmap16_3
+            PBoxMA3_12.Image = bmap12_3
 
-            PBoxMA4_28.Image = CType(bmap28_4, Bitmap)
-            PBoxMA4_24.Image = CType(bmap24_4, Bitmap)
-            PBoxMA4_20.Image = CType(bmap20_4, Bitmap)
-            PBoxMA4_16.Image = CType(bmap16_4, Bitmap)
-            PBoxMA4_12.Image = CType(bmap12_4, Bitmap)
+            PBoxMA4_28.Image = bmap28_4
+            PBoxMA4_24.Image = bmap24_4
+            PBoxMA4_20.Image = bmap20_4
+            PBoxMA4_16.Image = bmap16_4
+            PBoxMA4_12.Image = bmap12_4
         End If
     End Sub
 #Region "Untermenüs Gitter"
@@ -408,23 +408,21 @@ Partial Public Class Hauptfenster
         Textbausteine.TE_Programname, MessageBoxButtons.YesNo, MessageBoxIcon.Error, MessageBoxDefaultButton.Button2)
         If result = DialogResult.Yes Then
             Dim bmap As New Bitmap(28 * 8, 28 * 8)
-            Dim graph As Graphics = Graphics.FromImage(bmap)
-            graph.Dispose()
             Select Case nr
                 Case 1
                     ' A cleared slot gets a blank 224 by 224 bitmap instead of Nothing. The "Image
                     ' Is Nothing" checks in Gitter and Ueberpruefe_leere_Symbole still see the
                     ' slot as loaded, and only the Pic flag records that it is empty.
-                    PBoxOriginal1.Image = CType(bmap, Bitmap)
+                    PBoxOriginal1.Image = bmap
                     Pic1 = False
                 Case 2
-                    PBoxOriginal2.Image = CType(bmap, Bitmap)
+                    PBoxOriginal2.Image = bmap
                     Pic2 = False
                 Case 3
-                    PBoxOriginal3.Image = CType(bmap, Bitmap)
+                    PBoxOriginal3.Image = bmap
                     Pic3 = False
                 Case 4
-                    PBoxOriginal4.Image = CType(bmap, Bitmap)
+                    PBoxOriginal4.Image = bmap
                     Pic4 = False
             End Select
             Bild_Symbol()
@@ -465,7 +463,7 @@ Partial Public Class Hauptfenster
         graph.Dispose()
         myPen.Dispose()
 
-        PBoxSymbolart.Image = CType(bmap, Bitmap)
+        PBoxSymbolart.Image = bmap
     End Sub
 
     Private Sub Ueberpruefe_leere_Symbole()
@@ -493,7 +491,7 @@ Partial Public Class Hauptfenster
                         graph.DrawImage(PBoxMA1_28.Image, bmapQuelle, New Rectangle(h * 28, v * 28, 28, 28), GraphicsUnit.Pixel)
                     End Using
 
-                    AnzahlFarben = DirectCast(CountColors(bmapNEU), UInteger)
+                    AnzahlFarben = CountColors(bmapNEU)
 
                     Farbe = bmapNEU.GetPixel(0, 0).ToArgb
                     TypenI += 1
@@ -537,7 +535,7 @@ Partial Public Class Hauptfenster
                         graph.DrawImage(PBoxMA2_28.Image, bmapQuelle, New Rectangle(h * 28, v * 28, 28, 28), GraphicsUnit.Pixel)
                     End Using
 
-                    AnzahlFarben = DirectCast(CountColors(bmapNEU), UInteger)
+                    AnzahlFarben = CountColors(bmapNEU)
 
                     Farbe = bmapNEU.GetPixel(0, 0).ToArgb
                     TypenI += 1
@@ -576,7 +574,7 @@ Partial Public Class Hauptfenster
                         graph.DrawImage(PBoxMA3_28.Image, bmapQuelle, New Rectangle(h * 28, v * 28, 28, 28), GraphicsUnit.Pixel)
                     End Using
 
-                    AnzahlFarben = DirectCast(CountColors(bmapNEU), UInteger)
+                    AnzahlFarben = CountColors(bmapNEU)
 
                     Farbe = bmapNEU.GetPixel(0, 0).ToArgb
                     TypenI += 1
@@ -611,7 +609,7 @@ Partial Public Class Hauptfenster
                         graph.DrawImage(PBoxMA4_28.Image, bmapQuelle, New Rectangle(h * 28, v * 28, 28, 28), GraphicsUnit.Pixel)
                     End Using
 
-                    AnzahlFarben = DirectCast(CountColors(bmapNEU), UInteger)
+                    AnzahlFarben = CountColors(bmapNEU)
 
                     Farbe = bmapNEU.GetPixel(0, 0).ToArgb
                     TypenI += 1
@@ -706,7 +704,7 @@ Partial Public Class Hauptfenster
         If leer = True Then graph28.FillRectangle(colBrush_leer, x * 24 + 1, y * 24 + 1, 23, 23)
         graph28.Dispose()
 
-        PBoxSymbolart.Image = CType(bmap28, Bitmap)
+        PBoxSymbolart.Image = bmap28
     End Sub
 
     Private Function CountColors(ByVal InBitmap As Bitmap) As UInteger

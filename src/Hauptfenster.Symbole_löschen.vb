@@ -60,13 +60,6 @@ Partial Public Class Hauptfenster
 		'
 		ProgBar2()
 		'
-		Const PicW = 150
-		' These sizes match the template layout the Quelle rectangles read from: five 30-pixel
-		' columns, one per symbol size, and 19 rows of 30 pixels (19*30 = 570).
-		Const PicH = 570
-		'
-		Dim b_g As New Bitmap(PicW, PicH)
-		'
 		Dim Rect_Quelle12_0 As New Rectangle(0, 0, 12, 12)
 		' Source column per size: x = 0, 30, 60, 90, 120. Row k of the template starts at y = 30*k
 		' for k = 0 to 18, so each 28-pixel cell still leaves a gap before the next row.
@@ -1547,7 +1540,7 @@ Partial Public Class Hauptfenster
 		g_g20.Dispose()
 		g_g24.Dispose()
 		g_g28.Dispose()
-		For Each Blatt As Bitmap In {g12, g16, g20, g24, g28, b_g}
+		For Each Blatt As Bitmap In {g12, g16, g20, g24, g28}
 			Blatt.Dispose()
 		Next
 

@@ -54,7 +54,6 @@ Partial Public Class Hauptfenster
         PBox20.Image = Nothing
         PBox24.Image = Nothing
         PBox28.Image = Nothing
-        Dim GrBild12 As New Bitmap(150, 570)
 
         Dim Zielrechteck12 As Rectangle = New Rectangle(0, 0, 12, 12)
         Dim Zielrechteck16 As Rectangle = New Rectangle(30, 0, 16, 16)
@@ -289,7 +288,7 @@ Partial Public Class Hauptfenster
         Grafbild24.Dispose()
         Grafbild28.Dispose()
         Graf28Maskiert.Dispose()
-        For Each Arbeitsbild As Bitmap In {Sym12, Sym16, Sym20, Sym24, Sym28, GrBild12, Symbol28Maskiert}
+        For Each Arbeitsbild As Bitmap In {Sym12, Sym16, Sym20, Sym24, Sym28, Symbol28Maskiert}
             Arbeitsbild.Dispose()
         Next
     End Sub
