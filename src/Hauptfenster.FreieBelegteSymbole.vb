@@ -66,7 +66,7 @@ Partial Public Class Hauptfenster
         If ((CheckBox_verwendeteSymbole.Checked Or Expertenmodus = False) And SymboleImProjekt(nr) = True) Then Exit Sub
 
         ' nur elementare Symbole anzeigen
-        If ((CheckBox_elementareSymbole.Checked Or Expertenmodus = False) And nr < 364) Then Exit Sub
+        If ((CheckBox_elementareSymbole.Checked Or Expertenmodus = False) And nr < ErsteUserNummer) Then Exit Sub
 
         ' Infos in DGV eintragen
         Dim rz As Integer = DGV_freieSymbole.RowCount
@@ -138,7 +138,7 @@ Partial Public Class Hauptfenster
         If ((CheckBox_verwendeteSymbole.Checked Or Expertenmodus = False) And SymboleImProjekt(nr) = True) Then Exit Sub
 
         ' nur elementare Symbole anzeigen
-        If ((CheckBox_elementareSymbole.Checked Or Expertenmodus = False) And nr < 364) Then Exit Sub
+        If ((CheckBox_elementareSymbole.Checked Or Expertenmodus = False) And nr < ErsteUserNummer) Then Exit Sub
 
         ' Infos in DGV eintragen
         Dim rz As Integer = DGV_belegteSymbole.RowCount

@@ -687,7 +687,7 @@ Partial Public Class Hauptfenster
                             ' only numbers from 0 to 1379 are recorded. For example, the line
                             ' "a|b|c|d|17" marks symbol 17 in both arrays. Lines with fewer than
                             ' five fields, or with no such number in the fifth, are skipped.
-                            If IsNumeric(Felder(4)) AndAlso CInt(Felder(4)) >= 0 AndAlso CInt(Felder(4)) < 1380 Then
+                            If IsNumeric(Felder(4)) AndAlso CInt(Felder(4)) >= 0 AndAlso CInt(Felder(4)) <= MaxSymbolNummer Then
                                 SymboleImProjekt(CInt(Felder(4))) = True
                                 SymboleEinzelprojekt(CInt(Felder(4))) = True
                             End If
