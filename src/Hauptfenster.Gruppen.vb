@@ -255,9 +255,9 @@ Partial Public Class Hauptfenster
                     If Not Symbolgruppen(SortSG(i)).Clear Then
                         If Symbolgruppen(SortSG(i)).GroupID = x Then
                             ' Outside Beta, only entries with no flex, no variants and an area of
-                            ' at least KleinstesSGTemlate are listed. For example, a 2 x 3 entry
-                            ' (area 6) shows when KleinstesSGTemlate is 6 or less.
-                            If Beta Or (Symbolgruppen(SortSG(i)).Flexible = "" And UBound(Symbolgruppen(SortSG(i)).Variante) = 0 And Symbolgruppen(SortSG(i)).DimensionX * Symbolgruppen(SortSG(i)).DimensionY > KleinstesSGTemlate - 1) Then
+                            ' at least KleinstesSGTemplate are listed. For example, a 2 x 3 entry
+                            ' (area 6) shows when KleinstesSGTemplate is 6 or less.
+                            If Beta Or (Symbolgruppen(SortSG(i)).Flexible = "" And UBound(Symbolgruppen(SortSG(i)).Variante) = 0 And Symbolgruppen(SortSG(i)).DimensionX * Symbolgruppen(SortSG(i)).DimensionY > KleinstesSGTemplate - 1) Then
                                 n += 1
                                 DGV_Symbolgroup.Rows.Add(New Object() {Symbolgruppen(SortSG(i)).SymbolGroupID.ToString()})
                                 DGV_Symbolgroup.Rows(n - 1).Height = 23

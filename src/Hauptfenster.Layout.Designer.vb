@@ -69,7 +69,7 @@ Partial Class Hauptfenster
         Me.TS_Button_Löschen = New System.Windows.Forms.ToolStripButton()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.GroupBox2 = New System.Windows.Forms.GroupBox()
-        Me.Button_MirHorrizontal = New System.Windows.Forms.Button()
+        Me.Button_MirHorizontal = New System.Windows.Forms.Button()
         Me.Button_MirVertikal = New System.Windows.Forms.Button()
         Me.Button_RotRechts = New System.Windows.Forms.Button()
         Me.Button_RotLinks = New System.Windows.Forms.Button()
@@ -345,15 +345,15 @@ Partial Class Hauptfenster
         Me.RButtonGitter_rot = New System.Windows.Forms.RadioButton()
         Me.LabelSymbolartRM_2 = New System.Windows.Forms.Label()
         Me.LabelSymbolartRM = New System.Windows.Forms.Label()
-        Me.ToolStripHepItemDEU = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripHepItemITA = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripHepItemENG = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripHepItemNOR = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripHepItemDAN = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripHepItemSPA = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripHepItemDUT = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripHepItemFRE = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripHepItemCAT = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripHelpItemDEU = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripHelpItemITA = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripHelpItemENG = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripHelpItemNOR = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripHelpItemDAN = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripHelpItemSPA = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripHelpItemDUT = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripHelpItemFRE = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripHelpItemCAT = New System.Windows.Forms.ToolStripMenuItem()
         Me.Spalte1 = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.Spalte2 = New System.Windows.Forms.DataGridViewImageColumn()
         Me.Spalte3 = New System.Windows.Forms.DataGridViewTextBoxColumn()
@@ -692,52 +692,52 @@ Partial Class Hauptfenster
         Me.TS_Label_Warnung.Text = "WDP aktiv"
         Me.TS_Label_Warnung.ForeColor = System.Drawing.Color.Red
         Me.TS_Label_Warnung.Visible = False
-        Me.TS_SplitButton_Help.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripHepItemDEU, Me.ToolStripHepItemENG, Me.ToolStripHepItemFRE, Me.ToolStripHepItemDUT, Me.ToolStripHepItemDAN, Me.ToolStripHepItemNOR, Me.ToolStripHepItemITA, Me.ToolStripHepItemSPA, Me.ToolStripHepItemCAT})
+        Me.TS_SplitButton_Help.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripHelpItemDEU, Me.ToolStripHelpItemENG, Me.ToolStripHelpItemFRE, Me.ToolStripHelpItemDUT, Me.ToolStripHelpItemDAN, Me.ToolStripHelpItemNOR, Me.ToolStripHelpItemITA, Me.ToolStripHelpItemSPA, Me.ToolStripHelpItemCAT})
         '
-        'ToolStripHepItemDEU
+        'ToolStripHelpItemDEU
         '
-        Me.ToolStripHepItemDEU.Name = "ToolStripHepItemDEU"
-        Me.ToolStripHepItemDEU.Text = "Deutsch"
+        Me.ToolStripHelpItemDEU.Name = "ToolStripHelpItemDEU"
+        Me.ToolStripHelpItemDEU.Text = "Deutsch"
         '
-        'ToolStripHepItemENG
+        'ToolStripHelpItemENG
         '
-        Me.ToolStripHepItemENG.Name = "ToolStripHepItemENG"
-        Me.ToolStripHepItemENG.Text = "English"
+        Me.ToolStripHelpItemENG.Name = "ToolStripHelpItemENG"
+        Me.ToolStripHelpItemENG.Text = "English"
         '
-        'ToolStripHepItemFRE
+        'ToolStripHelpItemFRE
         '
-        Me.ToolStripHepItemFRE.Name = "ToolStripHepItemFRE"
-        Me.ToolStripHepItemFRE.Text = "Français"
+        Me.ToolStripHelpItemFRE.Name = "ToolStripHelpItemFRE"
+        Me.ToolStripHelpItemFRE.Text = "Français"
         '
-        'ToolStripHepItemDUT
+        'ToolStripHelpItemDUT
         '
-        Me.ToolStripHepItemDUT.Name = "ToolStripHepItemDUT"
-        Me.ToolStripHepItemDUT.Text = "Nederlands"
+        Me.ToolStripHelpItemDUT.Name = "ToolStripHelpItemDUT"
+        Me.ToolStripHelpItemDUT.Text = "Nederlands"
         '
-        'ToolStripHepItemDAN
+        'ToolStripHelpItemDAN
         '
-        Me.ToolStripHepItemDAN.Name = "ToolStripHepItemDAN"
-        Me.ToolStripHepItemDAN.Text = "Dansk"
+        Me.ToolStripHelpItemDAN.Name = "ToolStripHelpItemDAN"
+        Me.ToolStripHelpItemDAN.Text = "Dansk"
         '
-        'ToolStripHepItemNOR
+        'ToolStripHelpItemNOR
         '
-        Me.ToolStripHepItemNOR.Name = "ToolStripHepItemNOR"
-        Me.ToolStripHepItemNOR.Text = "Norsk"
+        Me.ToolStripHelpItemNOR.Name = "ToolStripHelpItemNOR"
+        Me.ToolStripHelpItemNOR.Text = "Norsk"
         '
-        'ToolStripHepItemITA
+        'ToolStripHelpItemITA
         '
-        Me.ToolStripHepItemITA.Name = "ToolStripHepItemITA"
-        Me.ToolStripHepItemITA.Text = "Italiano"
+        Me.ToolStripHelpItemITA.Name = "ToolStripHelpItemITA"
+        Me.ToolStripHelpItemITA.Text = "Italiano"
         '
-        'ToolStripHepItemSPA
+        'ToolStripHelpItemSPA
         '
-        Me.ToolStripHepItemSPA.Name = "ToolStripHepItemSPA"
-        Me.ToolStripHepItemSPA.Text = "Español"
+        Me.ToolStripHelpItemSPA.Name = "ToolStripHelpItemSPA"
+        Me.ToolStripHelpItemSPA.Text = "Español"
         '
-        'ToolStripHepItemCAT
+        'ToolStripHelpItemCAT
         '
-        Me.ToolStripHepItemCAT.Name = "ToolStripHepItemCAT"
-        Me.ToolStripHepItemCAT.Text = "Català"
+        Me.ToolStripHelpItemCAT.Name = "ToolStripHelpItemCAT"
+        Me.ToolStripHelpItemCAT.Text = "Català"
         '
         'StatusStrip1
         '
@@ -1804,7 +1804,7 @@ Partial Class Hauptfenster
         Me.GroupBox1.Controls.Add(Me.Button_RotLinks)
         Me.GroupBox1.Controls.Add(Me.Button_RotRechts)
         Me.GroupBox1.Controls.Add(Me.Button_MirVertikal)
-        Me.GroupBox1.Controls.Add(Me.Button_MirHorrizontal)
+        Me.GroupBox1.Controls.Add(Me.Button_MirHorizontal)
         Me.GroupBox1.Location = New System.Drawing.Point(695, 253)
         Me.GroupBox1.Name = "GroupBox1"
         Me.GroupBox1.Size = New System.Drawing.Size(200, 82)
@@ -1838,14 +1838,14 @@ Partial Class Hauptfenster
         Me.Button_MirVertikal.Text = "vertikal"
         Me.Button_MirVertikal.UseVisualStyleBackColor = True
         '
-        'Button_MirHorrizontal
+        'Button_MirHorizontal
         '
-        Me.Button_MirHorrizontal.Location = New System.Drawing.Point(102, 48)
-        Me.Button_MirHorrizontal.Name = "Button_MirHorrizontal"
-        Me.Button_MirHorrizontal.Size = New System.Drawing.Size(90, 28)
-        Me.Button_MirHorrizontal.TabIndex = 98
-        Me.Button_MirHorrizontal.Text = "horizontal"
-        Me.Button_MirHorrizontal.UseVisualStyleBackColor = True
+        Me.Button_MirHorizontal.Location = New System.Drawing.Point(102, 48)
+        Me.Button_MirHorizontal.Name = "Button_MirHorizontal"
+        Me.Button_MirHorizontal.Size = New System.Drawing.Size(90, 28)
+        Me.Button_MirHorizontal.TabIndex = 98
+        Me.Button_MirHorizontal.Text = "horizontal"
+        Me.Button_MirHorizontal.UseVisualStyleBackColor = True
         '
         'GroupBox2
         '

@@ -26,7 +26,7 @@ Partial Public Class Hauptfenster
         End If
 
         If ChangeTemplate = True Then
-            If MessageBox.Show(Me, MB_Templade1 + vbNewLine + MB_speichern2 + vbNewLine + MB_speichern3 + vbNewLine + MB_speichern4, TE_Programname, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = System.Windows.Forms.DialogResult.No Then Exit Sub
+            If MessageBox.Show(Me, MB_Template1 + vbNewLine + MB_speichern2 + vbNewLine + MB_speichern3 + vbNewLine + MB_speichern4, TE_Programname, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = System.Windows.Forms.DialogResult.No Then Exit Sub
             ' Template_Refresh runs only after the user has agreed to leave the changed template.
             Template_Refresh()
         End If
@@ -52,7 +52,7 @@ Partial Public Class Hauptfenster
         End If
 
         If ChangeTemplate = True Then
-            If MessageBox.Show(Me, MB_Templade1 + vbNewLine + MB_speichern2 + vbNewLine + MB_speichern3 + vbNewLine + MB_speichern5, TE_Programname, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = System.Windows.Forms.DialogResult.No Then Exit Sub
+            If MessageBox.Show(Me, MB_Template1 + vbNewLine + MB_speichern2 + vbNewLine + MB_speichern3 + vbNewLine + MB_speichern5, TE_Programname, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = System.Windows.Forms.DialogResult.No Then Exit Sub
             Template_Refresh()
         End If
 
@@ -131,74 +131,74 @@ Partial Public Class Hauptfenster
         ' Hilfedatei deutsch, default
         If File.Exists(Backslash(Hauptordner, True) + "Symbolgruppen-Editor " + Init.MyVersion.ToString + ".pdf") Then
             Help_Datei(0) = Backslash(Hauptordner, True) + "Symbolgruppen-Editor " + Init.MyVersion.ToString + ".pdf"
-            ToolStripHepItemDEU.Visible = True
+            ToolStripHelpItemDEU.Visible = True
         Else
-            ToolStripHepItemDEU.Visible = False
+            ToolStripHelpItemDEU.Visible = False
         End If
 
         ' Hilfedatei englisch
         If File.Exists(Backslash(Hauptordner, True) + "Symbolgruppen-Editor " + Init.MyVersion.ToString + "_ENG.pdf") Then
             Help_Datei(1) = Backslash(Hauptordner, True) + "Symbolgruppen-Editor " + Init.MyVersion.ToString + "_ENG.pdf"
-            ToolStripHepItemENG.Visible = True
+            ToolStripHelpItemENG.Visible = True
         Else
-            ToolStripHepItemENG.Visible = False
+            ToolStripHelpItemENG.Visible = False
         End If
 
         ' Hilfedatei französisch
         If File.Exists(Backslash(Hauptordner, True) + "Symbolgruppen-Editor " + Init.MyVersion.ToString + "_FRE.pdf") Then
             Help_Datei(2) = Backslash(Hauptordner, True) + "Symbolgruppen-Editor " + Init.MyVersion.ToString + "_FRE.pdf"
-            ToolStripHepItemFRE.Visible = True
+            ToolStripHelpItemFRE.Visible = True
         Else
-            ToolStripHepItemFRE.Visible = False
+            ToolStripHelpItemFRE.Visible = False
         End If
 
         ' Hilfedatei niederländisch
         If File.Exists(Backslash(Hauptordner, True) + "Symbolgruppen-Editor " + Init.MyVersion.ToString + "_DUT.pdf") Then
             Help_Datei(3) = Backslash(Hauptordner, True) + "Symbolgruppen-Editor " + Init.MyVersion.ToString + "_DUT.pdf"
-            ToolStripHepItemDUT.Visible = True
+            ToolStripHelpItemDUT.Visible = True
         Else
-            ToolStripHepItemDUT.Visible = False
+            ToolStripHelpItemDUT.Visible = False
         End If
 
         ' Hilfedatei dänisch
         If File.Exists(Backslash(Hauptordner, True) + "Symbolgruppen-Editor " + Init.MyVersion.ToString + "_DAN.pdf") Then
             Help_Datei(4) = Backslash(Hauptordner, True) + "Symbolgruppen-Editor " + Init.MyVersion.ToString + "_DAN.pdf"
-            ToolStripHepItemDAN.Visible = True
+            ToolStripHelpItemDAN.Visible = True
         Else
-            ToolStripHepItemDAN.Visible = False
+            ToolStripHelpItemDAN.Visible = False
         End If
 
         ' Hilfedatei norwegisch
         If File.Exists(Backslash(Hauptordner, True) + "Symbolgruppen-Editor " + Init.MyVersion.ToString + "_NOR.pdf") Then
             Help_Datei(5) = Backslash(Hauptordner, True) + "Symbolgruppen-Editor " + Init.MyVersion.ToString + "_NOR.pdf"
-            ToolStripHepItemNOR.Visible = True
+            ToolStripHelpItemNOR.Visible = True
         Else
-            ToolStripHepItemNOR.Visible = False
+            ToolStripHelpItemNOR.Visible = False
         End If
 
         ' Hilfedatei italienisch
         If File.Exists(Backslash(Hauptordner, True) + "Symbolgruppen-Editor " + Init.MyVersion.ToString + "_ITA.pdf") Then
             Help_Datei(6) = Backslash(Hauptordner, True) + "Symbolgruppen-Editor " + Init.MyVersion.ToString + "_ITA.pdf"
-            ToolStripHepItemITA.Visible = True
+            ToolStripHelpItemITA.Visible = True
         Else
-            ToolStripHepItemITA.Visible = False
+            ToolStripHelpItemITA.Visible = False
         End If
 
 
         ' Hilfedatei spanisch
         If File.Exists(Backslash(Hauptordner, True) + "Symbolgruppen-Editor " + Init.MyVersion.ToString + "_SPA.pdf") Then
             Help_Datei(7) = Backslash(Hauptordner, True) + "Symbolgruppen-Editor " + Init.MyVersion.ToString + "_SPA.pdf"
-            ToolStripHepItemSPA.Visible = True
+            ToolStripHelpItemSPA.Visible = True
         Else
-            ToolStripHepItemSPA.Visible = False
+            ToolStripHelpItemSPA.Visible = False
         End If
 
         ' Hilfedatei katalanisch
         If File.Exists(Backslash(Hauptordner, True) + "Symbolgruppen-Editor " + Init.MyVersion.ToString + "_CAT.pdf") Then
             Help_Datei(8) = Backslash(Hauptordner, True) + "Symbolgruppen-Editor " + Init.MyVersion.ToString + "_CAT.pdf"
-            ToolStripHepItemCAT.Visible = True
+            ToolStripHelpItemCAT.Visible = True
         Else
-            ToolStripHepItemCAT.Visible = False
+            ToolStripHelpItemCAT.Visible = False
         End If
 
     End Sub
@@ -788,11 +788,11 @@ Partial Public Class Hauptfenster
                             CB_Usertabellen.Items.Add(sVerzeichnis)
                         End If
 
-                        ' letzeTabelle is zero-based like the combo box, while Anzahl_UT is
+                        ' letzteTabelle is zero-based like the combo box, while Anzahl_UT is
                         ' one-based. For example, the third accepted table gives Anzahl_UT 3 and
-                        ' letzeTabelle 2. This only lines up because a combo item is added for
+                        ' letzteTabelle 2. This only lines up because a combo item is added for
                         ' every accepted table and for nothing else.
-                        If sVerzeichnis = sLetzteTabelle Then letzeTabelle = Anzahl_UT - 1
+                        If sVerzeichnis = sLetzteTabelle Then letzteTabelle = Anzahl_UT - 1
                     End If
                 End If
 

@@ -12,7 +12,7 @@ Partial Class Hauptfenster
     Friend WithEvents TS_Button_Löschen As ToolStripButton
     Friend WithEvents GroupBox1 As GroupBox
     Friend WithEvents GroupBox2 As GroupBox
-    Friend WithEvents Button_MirHorrizontal As Button
+    Friend WithEvents Button_MirHorizontal As Button
     Friend WithEvents Button_MirVertikal As Button
     Friend WithEvents Button_RotRechts As Button
     Friend WithEvents Button_RotLinks As Button

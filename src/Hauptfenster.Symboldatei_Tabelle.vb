@@ -503,7 +503,7 @@ Partial Public Class Hauptfenster
         XMLWrite(Options_Datei, "Option", "WDP Verzeichnis", FolderBrowserDialog1.SelectedPath)
         WDPordner = FolderBrowserDialog1.SelectedPath
         WDPVersion = Directory.Exists(Backslash(WDPordner, True) & WDPSymbolordner)
-        letzeTabelle = 0
+        letzteTabelle = 0
         Symboltabellen_ermitteln()
         Infobereich()
         Menuleiste_Refresh()

@@ -115,9 +115,9 @@ Partial Public Class Hauptfenster
         Else
             TabellenSuchen(Backslash(WDPordner, True) + WDPSymbolordner)
             If CB_Usertabellen.Items.Count > 0 Then
-                ' letzeTabelle must be a valid index here. Changing the selection runs the refresh
+                ' letzteTabelle must be a valid index here. Changing the selection runs the refresh
                 ' in SelectedIndexChanged.
-                CB_Usertabellen.SelectedItem = CB_Usertabellen.Items(letzeTabelle)
+                CB_Usertabellen.SelectedItem = CB_Usertabellen.Items(letzteTabelle)
                 Button1.Enabled = True
             End If
         End If

@@ -107,7 +107,7 @@ Partial Public Class Hauptfenster
         If Name = "Main" Then
             Call SetXMLElementAttributeIfNotZero(NewRoot, "Rotate", Variante.Rotate)
         Else
-            Call SetXMLElementAttributeIFZero(NewRoot, "Rotate", Variante.Rotate)
+            Call SetXMLElementAttributeEvenIfZero(NewRoot, "Rotate", Variante.Rotate)
         End If
         Node.AppendChild(NewRoot)
 
@@ -191,10 +191,7 @@ Partial Public Class Hauptfenster
 
     End Function
 
-    ''' <summary>
-    ''' Despite the name, the value is always written, zero included.
-    ''' </summary>
-    Public Sub SetXMLElementAttributeIFZero(ByRef Node As XmlElement, ByVal AttrName As String, ByVal Value As Integer)
+    Public Sub SetXMLElementAttributeEvenIfZero(ByRef Node As XmlElement, ByVal AttrName As String, ByVal Value As Integer)
         On Error Resume Next
         Call SetXMLElementAttribute(Node, AttrName, Format(Value))
     End Sub

@@ -487,12 +487,12 @@ Partial Public Class Hauptfenster
         TempSG = XMLRead(LetzteVorlage, "Symbolgruppe", "Gruppenname", "Neu")       'Name der Symbolgruppe
         TempX = XMLRead(LetzteVorlage, "Symbolgruppe", "Spalten", "")               'Breite in Gitterzellen
         ' The size check below compares the cell count, not each side, so a 1 x 6 template passes
-        ' when KleinstesSGTemlate is 6.
+        ' when KleinstesSGTemplate is 6.
         TempY = XMLRead(LetzteVorlage, "Symbolgruppe", "Zeilen", "")                'Höhe in Gitterzellen
 
-        'Keine Übergabe wenn Template kleiner als KleinstesSGTemlate (<Template ist nicht korrekt aufgebaut!>)
-        'Da in LoadSheet schon abgeprüft werden alle vorhandene Templates eine Größe >= KleinstesSGTemlate aufweisen
-        If TempX * TempY < KleinstesSGTemlate Then Exit Sub
+        'Keine Übergabe wenn Template kleiner als KleinstesSGTemplate (<Template ist nicht korrekt aufgebaut!>)
+        'Da in LoadSheet schon abgeprüft werden alle vorhandene Templates eine Größe >= KleinstesSGTemplate aufweisen
+        If TempX * TempY < KleinstesSGTemplate Then Exit Sub
 
         'Gruppenzugehörigkeit überprüfen
         TempGroupIndex = 0                          'Zeiger Gruppennummer im Array berechnen

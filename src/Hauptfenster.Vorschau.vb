@@ -465,7 +465,7 @@ Partial Public Class Hauptfenster
         Menuleiste_Refresh()
     End Sub
 
-    Private Sub Button_MirHorrizontal_Click(sender As Object, e As EventArgs) Handles Button_MirHorrizontal.Click
+    Private Sub Button_MirHorizontal_Click(sender As Object, e As EventArgs) Handles Button_MirHorizontal.Click
         '   SymbolbildV1_1, SymbolbildV1_2, SymbolbildV1_3, SymbolbildV1_4 drehen
         ' libgdiplus spiegelt ein schon gezeichnetes Bild ohne Drehung nicht, eine Kopie davon schon.
         PBoxOriginal1.Image = PBoxOriginal1.Image?.Clone

@@ -45,15 +45,15 @@ Partial Public Class Hauptfenster
     ''' </summary>
     Private components As System.ComponentModel.IContainer
 
-    Friend WithEvents ToolStripHepItemDEU As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripHepItemITA As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripHepItemENG As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripHepItemNOR As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripHepItemDAN As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripHepItemSPA As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripHepItemDUT As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripHepItemFRE As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripHepItemCAT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripHelpItemDEU As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripHelpItemITA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripHelpItemENG As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripHelpItemNOR As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripHelpItemDAN As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripHelpItemSPA As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripHelpItemDUT As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripHelpItemFRE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripHelpItemCAT As System.Windows.Forms.ToolStripMenuItem
     ''' <summary>
     ''' These columns are declared without the System.Windows.Forms prefix. They resolve only while
     ''' that namespace is imported for this file or project.

@@ -26,7 +26,7 @@ Public Module Init
     Public SGEPosX As Integer = -1
     Public SGEPosY As Integer = -1
     Public SplitterGruppen As Integer = 200
-    Public KleinstesSGTemlate As Integer = 3
+    Public KleinstesSGTemplate As Integer = 3
     Public Anzahl_UT As Integer = 0
     Public Const MaxSymbolNummer As Integer = 1379
     Public MyProgVer As String = ""

@@ -12,7 +12,7 @@ Public Module Textbausteine
     Public Const MB_Beenden As String = "Soll das Programm wirklich beendet werden?"
     Public Const MB_Daten As String = "Nicht gespeicherte Daten gehen verloren."
     Public Const MB_Hilfe1 As String = "Es wurde keine Hilfedatei gefunden."
-    Public Const MB_Templade1 As String = "Das Template wurde geändert."
+    Public Const MB_Template1 As String = "Das Template wurde geändert."
     Public Const MB_speichern1 As String = "Das Symbol wurde geändert."
     Public Const MB_speichern2 As String = "Die Änderungen wurden noch nicht gespeichert."
     Public Const MB_speichern3 As String = "Beim Wechsel gehen sie verloren."

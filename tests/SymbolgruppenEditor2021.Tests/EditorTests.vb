@@ -199,7 +199,7 @@ Public Class EditorTests
             f.ButtonMA1_Load.PerformClick()
             Dim Rot = Function(x As Double, y As Double) CType(f.PBoxMA1_28.Image, Bitmap).GetPixel(CInt(f.PBoxMA1_28.Image.Width * x), CInt(f.PBoxMA1_28.Image.Height * y)).ToArgb = Color.Red.ToArgb
             Assert.True(Rot(0.25, 0.25))
-            f.Button_MirHorrizontal.PerformClick()
+            f.Button_MirHorizontal.PerformClick()
             Assert.False(Rot(0.25, 0.25))
             Assert.True(Rot(0.75, 0.25))
             Assert.Equal(Color.Red.ToArgb, CType(f.PBoxOriginal1.Image, Bitmap).GetPixel(42, 14).ToArgb)

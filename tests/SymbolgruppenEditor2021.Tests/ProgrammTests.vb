@@ -93,13 +93,13 @@ Public Class ProgrammTests
                                          End Sub)
             f.TS_SplitButton_Help.PerformButtonClick()
             Assert.True(Gemeldet)
-            Assert.False(f.ToolStripHepItemENG.Available)
+            Assert.False(f.ToolStripHelpItemENG.Available)
             Dim Hilfe As String = Path.Combine(Init.Hauptordner, "Symbolgruppen-Editor " & Init.MyVersion & "_ENG.pdf")
             File.WriteAllText(Hilfe, "%PDF-1.4")
             Try
                 f = u.Neustart()
-                Assert.True(f.ToolStripHepItemENG.Available)
-                Assert.False(f.ToolStripHepItemDEU.Available)
+                Assert.True(f.ToolStripHelpItemENG.Available)
+                Assert.False(f.ToolStripHelpItemDEU.Available)
             Finally
                 File.Delete(Hilfe)
             End Try
