@@ -2,47 +2,18 @@
 Partial Public Class Hauptfenster
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Dim at class level makes these fields Private to Hauptfenster. Other parts of this partial
-    ''' class can use them, but nothing outside the class can. ScreenBreite and ScreenHöhe are both
-    ''' Integer and start at 0.
-    ''' </summary>
     Dim ScreenBreite, ScreenHöhe As Integer
     Dim SymQuellBmp As Image
-    ''' <summary>
-    ''' Graphics, Image, Pen and Brush wrap GDI+ handles that stay held until Dispose is called.
-    ''' Pointing a field at a new object does not free the one it held before.
-    ''' </summary>
     Dim SymQuellGrafik As Graphics
     Dim SymboleImProjekt() As Boolean
     Dim SymboleElementar() As Boolean
     Dim Iconname() As String
-    ''' <summary>
-    ''' Gruppen and Symbolgruppen are also Nothing until sized. A ReDim to n gives indices 0 through
-    ''' n, so one more element than n.
-    ''' </summary>
     Dim Gruppen() As SGroup
     Dim Symbolgruppen() As SSymbolGroup
-    ''' <summary>
-    ''' The type of KopieSymbolgruppe is not declared in this file. Whether assigning it copies the
-    ''' value or shares a reference depends on whether SSymbolGroup is a Structure or a Class.
-    ''' </summary>
     Dim KopieSymbolgruppe As SSymbolGroup
-    ''' <summary>
-    ''' KopieElementeUp and KopieElementeDown share the SVariante type.
-    ''' </summary>
     Dim KopieElementeUp, KopieElementeDown As SVariante
-    ''' <summary>
-    ''' In VB.NET one As clause types every name in the list, so SortGroup, SortSG and SortRotate
-    ''' are all Integer arrays. Each stays Nothing until a ReDim or assignment, so reading Length or
-    ''' an element first throws NullReferenceException.
-    ''' </summary>
     Dim SortGroup(), SortSG(), SortRotate() As Integer
 
-    ''' <summary>
-    ''' Unlike the control fields below, components is Private and has no WithEvents, so no Handles
-    ''' clause can bind to it. It is Nothing until assigned.
-    ''' </summary>
     Private components As System.ComponentModel.IContainer
 
     Friend WithEvents ToolStripHelpItemDEU As System.Windows.Forms.ToolStripMenuItem
@@ -54,10 +25,6 @@ Partial Public Class Hauptfenster
     Friend WithEvents ToolStripHelpItemDUT As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripHelpItemFRE As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripHelpItemCAT As System.Windows.Forms.ToolStripMenuItem
-    ''' <summary>
-    ''' These columns are declared without the System.Windows.Forms prefix. They resolve only while
-    ''' that namespace is imported for this file or project.
-    ''' </summary>
     Friend WithEvents Spalte1 As DataGridViewTextBoxColumn
     Friend WithEvents Spalte2 As DataGridViewImageColumn
     Friend WithEvents Spalte3 As DataGridViewTextBoxColumn
