@@ -38,7 +38,7 @@ Partial Public Class Hauptfenster
     ''' </summary>
     Private Sub Text1_zu_Bild1()
 
-        Dim sbrush_StaticText5 As New SolidBrush(Textfarbe1) 'Brushobjekt zuweisen oder löschen für die Farbe
+        Dim sbrush_Text1 As New SolidBrush(Textfarbe1) 'Brushobjekt zuweisen oder löschen für die Farbe
         Dim textstil As FontStyle 'Definition von textstil, um mehrere Styles benutzen zu können.
 
         ' Starts as Regular (zero), so the flags below can be OR'ed together in any combination.
@@ -60,11 +60,11 @@ Partial Public Class Hauptfenster
             textstil = textstil Or FontStyle.Italic
         End If
 
-        Dim font_StaticText5 As Font
-        Dim font_StaticText5_1 As Font
-        Dim font_StaticText5_2 As Font
-        Dim font_StaticText5_3 As Font
-        Dim font_StaticText5_4 As Font
+        Dim font1_28 As Font
+        Dim font1_24 As Font
+        Dim font1_20 As Font
+        Dim font1_16 As Font
+        Dim font1_12 As Font
 
         Dim bitmap28 As Bitmap
         Dim bitmap28neu As Bitmap
@@ -125,11 +125,11 @@ Partial Public Class Hauptfenster
         ' Index 0 to 4 of PunktweiteTemp belongs to the 28, 24, 20, 16 and 12 previews in that
         ' order. Each difference must stay above zero, because Font throws on a size of zero or
         ' less.
-        font_StaticText5 = New Font(Textfontname1, (Textgröße1 - PunktweiteTemp(0)), textstil, GraphicsUnit.Pixel)
-        font_StaticText5_1 = New Font(Textfontname1, (Textgröße1 - PunktweiteTemp(1)), textstil, GraphicsUnit.Pixel)
-        font_StaticText5_2 = New Font(Textfontname1, (Textgröße1 - PunktweiteTemp(2)), textstil, GraphicsUnit.Pixel)
-        font_StaticText5_3 = New Font(Textfontname1, (Textgröße1 - PunktweiteTemp(3)), textstil, GraphicsUnit.Pixel)
-        font_StaticText5_4 = New Font(Textfontname1, (Textgröße1 - PunktweiteTemp(4)), textstil, GraphicsUnit.Pixel)
+        font1_28 = New Font(Textfontname1, (Textgröße1 - PunktweiteTemp(0)), textstil, GraphicsUnit.Pixel)
+        font1_24 = New Font(Textfontname1, (Textgröße1 - PunktweiteTemp(1)), textstil, GraphicsUnit.Pixel)
+        font1_20 = New Font(Textfontname1, (Textgröße1 - PunktweiteTemp(2)), textstil, GraphicsUnit.Pixel)
+        font1_16 = New Font(Textfontname1, (Textgröße1 - PunktweiteTemp(3)), textstil, GraphicsUnit.Pixel)
+        font1_12 = New Font(Textfontname1, (Textgröße1 - PunktweiteTemp(4)), textstil, GraphicsUnit.Pixel)
 
         'Ohne Transformation wird auf die Bitmap zu gezeichnet
         bitmap28 = New Bitmap(500, 500)
@@ -221,11 +221,11 @@ Partial Public Class Hauptfenster
 
         ' Positions are given for the 28 preview and scaled by size / 28 for the others. For
         ' example, X = 14 becomes 12 on the 24 preview and 6 on the 12 preview.
-        gmain1_28.DrawString(Text1, font_StaticText5, sbrush_StaticText5, CSng(Textposition1_X), CSng(Textposition1_Y))
-        gmain1_24.DrawString(Text1, font_StaticText5_1, sbrush_StaticText5, CSng(Textposition1_X / 28 * 24), CSng(Textposition1_Y / 28 * 24))
-        gmain1_20.DrawString(Text1, font_StaticText5_2, sbrush_StaticText5, CSng(Textposition1_X / 28 * 20), CSng(Textposition1_Y / 28 * 20))
-        gmain1_16.DrawString(Text1, font_StaticText5_3, sbrush_StaticText5, CSng(Textposition1_X / 28 * 16), CSng(Textposition1_Y / 28 * 16))
-        gmain1_12.DrawString(Text1, font_StaticText5_4, sbrush_StaticText5, CSng(Textposition1_X / 28 * 12), CSng(Textposition1_Y / 28 * 12))
+        gmain1_28.DrawString(Text1, font1_28, sbrush_Text1, CSng(Textposition1_X), CSng(Textposition1_Y))
+        gmain1_24.DrawString(Text1, font1_24, sbrush_Text1, CSng(Textposition1_X / 28 * 24), CSng(Textposition1_Y / 28 * 24))
+        gmain1_20.DrawString(Text1, font1_20, sbrush_Text1, CSng(Textposition1_X / 28 * 20), CSng(Textposition1_Y / 28 * 20))
+        gmain1_16.DrawString(Text1, font1_16, sbrush_Text1, CSng(Textposition1_X / 28 * 16), CSng(Textposition1_Y / 28 * 16))
+        gmain1_12.DrawString(Text1, font1_12, sbrush_Text1, CSng(Textposition1_X / 28 * 12), CSng(Textposition1_Y / 28 * 12))
 
         ' Transforms are prepended, so each point is first moved by minus the anchor, then
         ' rotated, then moved back. The text therefore turns about its own anchor point and not
@@ -307,7 +307,7 @@ Partial Public Class Hauptfenster
         g12neu_fertig.Dispose()
 
         For Each Hilfsobjekt As IDisposable In {bitmap28, bitmap28neu, bitmap24, bitmap24neu, bitmap20, bitmap20neu, bitmap16, bitmap16neu, bitmap12, bitmap12neu,
-                font_StaticText5, font_StaticText5_1, font_StaticText5_2, font_StaticText5_3, font_StaticText5_4, sbrush_StaticText5}
+                font1_28, font1_24, font1_20, font1_16, font1_12, sbrush_Text1}
             Hilfsobjekt.Dispose()
         Next
 

@@ -18,7 +18,7 @@ Partial Public Class Hauptfenster
         If Textkursiv2 = True Then Textstil2 = Textstil2 Or FontStyle.Italic
 
         ' The fonts serve the 28, 24, 20, 16 and 12 previews, in that order.
-        Dim Font_Textgröße_Ursprung_D2, Font_Textgröße_Ursprung_At3EM, Font_Textgröße_Ursprung_MA2_20, Font_Textgröße_Ursprung_MA2_16,
+        Dim Font_Textgröße_Ursprung_MA2_28, Font_Textgröße_Ursprung_MA2_24, Font_Textgröße_Ursprung_MA2_20, Font_Textgröße_Ursprung_MA2_16,
             Font_Textgröße_Ursprung_MA2_12 As Font
 
         Dim Selbst_erzeugte_Textgröße As Single = Textgröße2
@@ -46,8 +46,8 @@ Partial Public Class Hauptfenster
         ' Textgröße2 minus that entry, so every entry must stay below Textgröße2. The Font
         ' constructor rejects a size of zero or less. GraphicsUnit.Pixel keeps the size in pixels
         ' regardless of screen DPI.
-        Font_Textgröße_Ursprung_D2 = New Font(Textfontname2, CSng(Textgröße2 - PunktweiteTemp(0)), Textstil2, GraphicsUnit.Pixel)
-        Font_Textgröße_Ursprung_At3EM = New Font(Textfontname2, CSng(Textgröße2 - PunktweiteTemp(1)), Textstil2, GraphicsUnit.Pixel)
+        Font_Textgröße_Ursprung_MA2_28 = New Font(Textfontname2, CSng(Textgröße2 - PunktweiteTemp(0)), Textstil2, GraphicsUnit.Pixel)
+        Font_Textgröße_Ursprung_MA2_24 = New Font(Textfontname2, CSng(Textgröße2 - PunktweiteTemp(1)), Textstil2, GraphicsUnit.Pixel)
         Font_Textgröße_Ursprung_MA2_20 = New Font(Textfontname2, CSng(Textgröße2 - PunktweiteTemp(2)), Textstil2, GraphicsUnit.Pixel)
         Font_Textgröße_Ursprung_MA2_16 = New Font(Textfontname2, CSng(Textgröße2 - PunktweiteTemp(3)), Textstil2, GraphicsUnit.Pixel)
         Font_Textgröße_Ursprung_MA2_12 = New Font(Textfontname2, CSng(Textgröße2 - PunktweiteTemp(4)), Textstil2, GraphicsUnit.Pixel)
@@ -55,17 +55,17 @@ Partial Public Class Hauptfenster
 
         ' Text is first drawn unrotated on a fixed 500 by 500 staging bitmap. The rotated copy
         ' goes onto a bitmap the size of its box, so anything rotated outside the box is cut off.
-        Dim TextBitmap_FontD2 As New Bitmap(500, 500)
+        Dim TextBitmap_Font_28G As New Bitmap(500, 500)
         Dim TextBitmap_Font_28G_gedreht As New Bitmap(PBoxMA2_28.Width, PBoxMA2_28.Height)
         Dim TextBitmap_Font_28G_fertig As New Bitmap(PBoxMA2_28.Width, PBoxMA2_28.Height)
-        Dim Zeichenfläche_Font_Textgröße_Ursprung_D2 As Graphics = Graphics.FromImage(TextBitmap_FontD2)
+        Dim Zeichenfläche_Font_Textgröße_Ursprung_MA2_28 As Graphics = Graphics.FromImage(TextBitmap_Font_28G)
         Dim Zeichenfläche_Font_Textgröße_Ursprung_MA2_28_drehen As Graphics = Graphics.FromImage(TextBitmap_Font_28G_gedreht)
         Dim Zeichenfläche_Font_Textgröße_Ursprung_MA2_28_fertig As Graphics = Graphics.FromImage(TextBitmap_Font_28G_fertig)
 
-        Dim TextBitmap_Font_24EM As New Bitmap(500, 500)
+        Dim TextBitmap_Font_24G As New Bitmap(500, 500)
         Dim TextBitmap_Font_24G_gedreht As New Bitmap(PBoxMA2_24.Width, PBoxMA2_24.Height)
         Dim TextBitmap_Font_24G_fertig As New Bitmap(PBoxMA2_24.Width, PBoxMA2_24.Height)
-        Dim Zeichenfläche_Font_Textgröße_Ursprung_At3EM As Graphics = Graphics.FromImage(TextBitmap_Font_24EM)
+        Dim Zeichenfläche_Font_Textgröße_Ursprung_MA2_24 As Graphics = Graphics.FromImage(TextBitmap_Font_24G)
         Dim Zeichenfläche_Font_Textgröße_Ursprung_MA2_24_drehen As Graphics = Graphics.FromImage(TextBitmap_Font_24G_gedreht)
         Dim Zeichenfläche_Font_Textgröße_Ursprung_MA2_24_fertig As Graphics = Graphics.FromImage(TextBitmap_Font_24G_fertig)
 
@@ -76,32 +76,32 @@ Partial Public Class Hauptfenster
         Dim Zeichenfläche_Font_Textgröße_Ursprung_MA2_20_drehen As Graphics = Graphics.FromImage(TextBitmap_Font_20G_gedreht)
         Dim Zeichenfläche_Font_Textgröße_Ursprung_MA2_20_fertig As Graphics = Graphics.FromImage(TextBitmap_Font_20G_fertig)
 
-        Dim TextBitmap_Font_MA2Screen_PBoxMA2_16 As New Bitmap(500, 500)
+        Dim TextBitmap_Font_16G As New Bitmap(500, 500)
         Dim TextBitmap_Font_16G_gedreht As New Bitmap(PBoxMA2_16.Width, PBoxMA2_16.Height)
         Dim TextBitmap_Font_16G_fertig As New Bitmap(PBoxMA2_16.Width, PBoxMA2_16.Height)
-        Dim Zeichenfläche_Font_Textgröße_Ursprung_MA2_16 As Graphics = Graphics.FromImage(TextBitmap_Font_MA2Screen_PBoxMA2_16)
+        Dim Zeichenfläche_Font_Textgröße_Ursprung_MA2_16 As Graphics = Graphics.FromImage(TextBitmap_Font_16G)
         Dim Zeichenfläche_Font_Textgröße_Ursprung_MA2_16_drehen As Graphics = Graphics.FromImage(TextBitmap_Font_16G_gedreht)
         Dim Zeichenfläche_Font_Textgröße_Ursprung_MA2_16_fertig As Graphics = Graphics.FromImage(TextBitmap_Font_16G_fertig)
 
-        Dim TextBitmap_Font_MA2Screen_PBoxMA2_12 As New Bitmap(500, 500)
+        Dim TextBitmap_Font_12G As New Bitmap(500, 500)
         Dim TextBitmap_Font_12G_gedreht As New Bitmap(PBoxMA2_12.Width, PBoxMA2_12.Height)
         Dim TextBitmap_Font_12G_fertig As New Bitmap(PBoxMA2_12.Width, PBoxMA2_12.Height)
-        Dim Zeichenfläche_Font_Textgröße_Ursprung_MA2_12 As Graphics = Graphics.FromImage(TextBitmap_Font_MA2Screen_PBoxMA2_12)
+        Dim Zeichenfläche_Font_Textgröße_Ursprung_MA2_12 As Graphics = Graphics.FromImage(TextBitmap_Font_12G)
         Dim Zeichenfläche_Font_Textgröße_Ursprung_MA2_12_drehen As Graphics = Graphics.FromImage(TextBitmap_Font_12G_gedreht)
         Dim Zeichenfläche_Font_Textgröße_Ursprung_MA2_12_fertig As Graphics = Graphics.FromImage(TextBitmap_Font_12G_fertig)
 
 
         ' Only the staging surfaces draw text, so only they need the text hint.
-        Zeichenfläche_Font_Textgröße_Ursprung_D2.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
-        Zeichenfläche_Font_Textgröße_Ursprung_At3EM.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
+        Zeichenfläche_Font_Textgröße_Ursprung_MA2_28.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
+        Zeichenfläche_Font_Textgröße_Ursprung_MA2_24.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_20.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_16.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_12.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
 
-        Zeichenfläche_Font_Textgröße_Ursprung_D2.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+        Zeichenfläche_Font_Textgröße_Ursprung_MA2_28.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_28_drehen.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_28_fertig.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
-        Zeichenfläche_Font_Textgröße_Ursprung_At3EM.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
+        Zeichenfläche_Font_Textgröße_Ursprung_MA2_24.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_24_drehen.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_24_fertig.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_20.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
@@ -116,10 +116,10 @@ Partial Public Class Hauptfenster
 
         ' A transparent background lets only the glyphs cover the preview picture when the layers
         ' are combined.
-        Zeichenfläche_Font_Textgröße_Ursprung_D2.Clear(System.Drawing.Color.Transparent)
+        Zeichenfläche_Font_Textgröße_Ursprung_MA2_28.Clear(System.Drawing.Color.Transparent)
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_28_drehen.Clear(System.Drawing.Color.Transparent)
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_28_fertig.Clear(System.Drawing.Color.Transparent)
-        Zeichenfläche_Font_Textgröße_Ursprung_At3EM.Clear(System.Drawing.Color.Transparent)
+        Zeichenfläche_Font_Textgröße_Ursprung_MA2_24.Clear(System.Drawing.Color.Transparent)
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_24_drehen.Clear(System.Drawing.Color.Transparent)
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_24_fertig.Clear(System.Drawing.Color.Transparent)
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_20.Clear(System.Drawing.Color.Transparent)
@@ -133,10 +133,10 @@ Partial Public Class Hauptfenster
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_12_fertig.Clear(System.Drawing.Color.Transparent)
 
         ' The 28 preview is the reference size, so its position is used unscaled.
-        Zeichenfläche_Font_Textgröße_Ursprung_D2.DrawString(Text2, Font_Textgröße_Ursprung_D2, Textpinsel2, Textposition2_X, Textposition2_Y)
+        Zeichenfläche_Font_Textgröße_Ursprung_MA2_28.DrawString(Text2, Font_Textgröße_Ursprung_MA2_28, Textpinsel2, Textposition2_X, Textposition2_Y)
         ' Positions scale by box size over 28. For example, X = 14 becomes 12, 10, 8 and 6 for the
         ' 24, 20, 16 and 12 previews.
-        Zeichenfläche_Font_Textgröße_Ursprung_At3EM.DrawString(Text2, Font_Textgröße_Ursprung_At3EM, Textpinsel2, Textposition2_X / 28 * 24, Textposition2_Y / 28 * 24)
+        Zeichenfläche_Font_Textgröße_Ursprung_MA2_24.DrawString(Text2, Font_Textgröße_Ursprung_MA2_24, Textpinsel2, Textposition2_X / 28 * 24, Textposition2_Y / 28 * 24)
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_20.DrawString(Text2, Font_Textgröße_Ursprung_MA2_20, Textpinsel2, Textposition2_X / 28 * 20, Textposition2_Y / 28 * 20)
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_16.DrawString(Text2, Font_Textgröße_Ursprung_MA2_16, Textpinsel2, Textposition2_X / 28 * 16, Textposition2_Y / 28 * 16)
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_12.DrawString(Text2, Font_Textgröße_Ursprung_MA2_12, Textpinsel2, Textposition2_X / 28 * 12, Textposition2_Y / 28 * 12)
@@ -147,14 +147,14 @@ Partial Public Class Hauptfenster
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_28_drehen.TranslateTransform(Textposition2_X, Textposition2_Y)
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_28_drehen.RotateTransform(Textwinkel2 * -1)
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_28_drehen.TranslateTransform(-Textposition2_X, -Textposition2_Y)
-        Zeichenfläche_Font_Textgröße_Ursprung_MA2_28_drehen.DrawImage(TextBitmap_FontD2, New Point(0, 0))
+        Zeichenfläche_Font_Textgröße_Ursprung_MA2_28_drehen.DrawImage(TextBitmap_Font_28G, New Point(0, 0))
 
         ' The pivot must use the same scaled position as the DrawString call above. Otherwise the
         ' text would turn around a point away from its anchor.
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_24_drehen.TranslateTransform(Textposition2_X / 28 * 24, Textposition2_Y / 28 * 24)
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_24_drehen.RotateTransform(Textwinkel2 * -1)
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_24_drehen.TranslateTransform(-Textposition2_X / 28 * 24, -Textposition2_Y / 28 * 24)
-        Zeichenfläche_Font_Textgröße_Ursprung_MA2_24_drehen.DrawImage(TextBitmap_Font_24EM, New Point(0, 0))
+        Zeichenfläche_Font_Textgröße_Ursprung_MA2_24_drehen.DrawImage(TextBitmap_Font_24G, New Point(0, 0))
 
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_20_drehen.TranslateTransform(Textposition2_X / 28 * 20, Textposition2_Y / 28 * 20)
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_20_drehen.RotateTransform(Textwinkel2 * -1)
@@ -164,12 +164,12 @@ Partial Public Class Hauptfenster
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_16_drehen.TranslateTransform(Textposition2_X / 28 * 16, Textposition2_Y / 28 * 16)
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_16_drehen.RotateTransform(Textwinkel2 * -1)
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_16_drehen.TranslateTransform(-Textposition2_X / 28 * 16, -Textposition2_Y / 28 * 16)
-        Zeichenfläche_Font_Textgröße_Ursprung_MA2_16_drehen.DrawImage(TextBitmap_Font_MA2Screen_PBoxMA2_16, New Point(0, 0))
+        Zeichenfläche_Font_Textgröße_Ursprung_MA2_16_drehen.DrawImage(TextBitmap_Font_16G, New Point(0, 0))
 
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_12_drehen.TranslateTransform(Textposition2_X / 28 * 12, Textposition2_Y / 28 * 12)
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_12_drehen.RotateTransform(Textwinkel2 * -1)
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_12_drehen.TranslateTransform(-Textposition2_X / 28 * 12, -Textposition2_Y / 28 * 12)
-        Zeichenfläche_Font_Textgröße_Ursprung_MA2_12_drehen.DrawImage(TextBitmap_Font_MA2Screen_PBoxMA2_12, New Point(0, 0))
+        Zeichenfläche_Font_Textgröße_Ursprung_MA2_12_drehen.DrawImage(TextBitmap_Font_12G, New Point(0, 0))
 
         ' The existing preview is drawn first and the text layer second. Swapping these would hide
         ' the text under the old picture. The source rectangle is the box size, so only that part
@@ -197,10 +197,10 @@ Partial Public Class Hauptfenster
         PBoxMA2_16.Image = TextBitmap_Font_16G_fertig
         PBoxMA2_12.Image = TextBitmap_Font_12G_fertig
 
-        Zeichenfläche_Font_Textgröße_Ursprung_D2.Dispose()
+        Zeichenfläche_Font_Textgröße_Ursprung_MA2_28.Dispose()
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_28_drehen.Dispose()
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_28_fertig.Dispose()
-        Zeichenfläche_Font_Textgröße_Ursprung_At3EM.Dispose()
+        Zeichenfläche_Font_Textgröße_Ursprung_MA2_24.Dispose()
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_24_drehen.Dispose()
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_24_fertig.Dispose()
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_20.Dispose()
@@ -212,9 +212,9 @@ Partial Public Class Hauptfenster
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_12.Dispose()
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_12_drehen.Dispose()
         Zeichenfläche_Font_Textgröße_Ursprung_MA2_12_fertig.Dispose()
-        For Each Hilfsobjekt As IDisposable In {TextBitmap_FontD2, TextBitmap_Font_28G_gedreht, TextBitmap_Font_24EM, TextBitmap_Font_24G_gedreht,
-                TextBitmap_Font_20G, TextBitmap_Font_20G_gedreht, TextBitmap_Font_MA2Screen_PBoxMA2_16, TextBitmap_Font_16G_gedreht,
-                TextBitmap_Font_MA2Screen_PBoxMA2_12, TextBitmap_Font_12G_gedreht, Font_Textgröße_Ursprung_D2, Font_Textgröße_Ursprung_At3EM,
+        For Each Hilfsobjekt As IDisposable In {TextBitmap_Font_28G, TextBitmap_Font_28G_gedreht, TextBitmap_Font_24G, TextBitmap_Font_24G_gedreht,
+                TextBitmap_Font_20G, TextBitmap_Font_20G_gedreht, TextBitmap_Font_16G, TextBitmap_Font_16G_gedreht,
+                TextBitmap_Font_12G, TextBitmap_Font_12G_gedreht, Font_Textgröße_Ursprung_MA2_28, Font_Textgröße_Ursprung_MA2_24,
                 Font_Textgröße_Ursprung_MA2_20, Font_Textgröße_Ursprung_MA2_16, Font_Textgröße_Ursprung_MA2_12, Textpinsel2}
             Hilfsobjekt.Dispose()
         Next
