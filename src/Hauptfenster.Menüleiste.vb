@@ -287,7 +287,7 @@ Partial Public Class Hauptfenster
     End Sub
 
     '##################################################################
-    '   Einstellungen Bild766, Symbole, Template
+    '   Einstellungen Bild, Symbole, Template
     '##################################################################
     Private Sub BzS_SzT()
 
@@ -445,7 +445,7 @@ Partial Public Class Hauptfenster
         ' This runs last, so it overrides the settings above: the button of the current view, and
         ' in views 2 to 4 "New", is always disabled.
         Select Case BzS_aktiv
-            Case 1                     ' Aktion Bild766, Symbole, Template
+            Case 1                     ' Aktion Bild, Symbole, Template
                 TS_Button_BzS.Enabled = False
 
             Case 2                              ' Button Symboltabelle
